@@ -109,20 +109,20 @@ Public Class FrmCreateACHFile
 
             ' These keys must match the ones UpdateExtraData writes, or saved values will not be
             ' reloaded on the next open.
-            If GeneralExtraDataDictionary.ContainsKey("Batch_" & _bank.CompanyIDNumber) Then
-                TEBatchNumber.Text = GeneralExtraDataDictionary("Batch_" & _bank.CompanyIDNumber).Data1
+            If SharedObjects.GeneralExtraDataDictionary.ContainsKey("Batch_" & _bank.CompanyIDNumber) Then
+                TEBatchNumber.Text = SharedObjects.GeneralExtraDataDictionary("Batch_" & _bank.CompanyIDNumber).Data1
             Else
                 TEBatchNumber.Text = "1"
             End If
 
-            If GeneralExtraDataDictionary.ContainsKey(_bank.GLKeyNumber & "NextCheckNumber") Then
-                TECheckNumber.Text = GeneralExtraDataDictionary(_bank.GLKeyNumber & "NextCheckNumber").Data1
+            If SharedObjects.GeneralExtraDataDictionary.ContainsKey(_bank.GLKeyNumber & "NextCheckNumber") Then
+                TECheckNumber.Text = SharedObjects.GeneralExtraDataDictionary(_bank.GLKeyNumber & "NextCheckNumber").Data1
             Else
                 TECheckNumber.Text = 1
             End If
 
-            If GeneralExtraDataDictionary.ContainsKey("Folder") Then
-                TEFolder.Text = GeneralExtraDataDictionary("Folder").Data1
+            If SharedObjects.GeneralExtraDataDictionary.ContainsKey("Folder") Then
+                TEFolder.Text = SharedObjects.GeneralExtraDataDictionary("Folder").Data1
             Else
                 TEFolder.Text = ""
                 ' With no saved folder, Run stays disabled until a folder path longer than 2
@@ -324,12 +324,12 @@ Public Class FrmCreateACHFile
             PadFile(sb)
             Application.DoEvents()
 
-            LBLProgress.Text = $"ACH File Created. Saving ACH File to:  {TEFolder.Text.Trim()}\ACH_{School.Code}_{Now.ToString("yyyyMMddHHmmss")}.txt"
+            LBLProgress.Text = $"ACH File Created. Saving ACH File to:  {TEFolder.Text.Trim()}\ACH_{SharedObjects.School.Code}_{Now.ToString("yyyyMMddHHmmss")}.txt"
             ProgressBar.Position = 75
             Application.DoEvents()
             System.Threading.Thread.Sleep(DELAY)
 
-            MEProcessing.Text += $"ACH File Created. Saving ACH File to:  {TEFolder.Text.Trim()}\ACH_{School.Code}_{Now.ToString("yyyyMMddHHmmss")}.txt{Environment.NewLine}"
+            MEProcessing.Text += $"ACH File Created. Saving ACH File to:  {TEFolder.Text.Trim()}\ACH_{SharedObjects.School.Code}_{Now.ToString("yyyyMMddHHmmss")}.txt{Environment.NewLine}"
             Application.DoEvents()
 
             ' The file is on disk before any printing. A declined or failed print still leaves it
@@ -557,9 +557,9 @@ Public Class FrmCreateACHFile
     Private Sub UpdateExtraData()
 
         Try
-            If GeneralExtraDataDictionary.ContainsKey("Batch_" & _bank.CompanyIDNumber) Then
-                GeneralExtraDataDictionary("Batch_" & _bank.CompanyIDNumber).Data1 = TEBatchNumber.Text.Trim()
-                GeneralExtraDataDictionary("Batch_" & _bank.CompanyIDNumber).Save()
+            If SharedObjects.GeneralExtraDataDictionary.ContainsKey("Batch_" & _bank.CompanyIDNumber) Then
+                SharedObjects.GeneralExtraDataDictionary("Batch_" & _bank.CompanyIDNumber).Data1 = TEBatchNumber.Text.Trim()
+                SharedObjects.GeneralExtraDataDictionary("Batch_" & _bank.CompanyIDNumber).Save()
             Else
                 Dim eData As New ExtraData()
 
@@ -572,12 +572,12 @@ Public Class FrmCreateACHFile
                 eData.Data2 = " "
                 eData.SchoolId = -1
                 eData.Save()
-                GeneralExtraDataDictionary.Add("Batch_" & _bank.CompanyIDNumber, eData)
+                SharedObjects.GeneralExtraDataDictionary.Add("Batch_" & _bank.CompanyIDNumber, eData)
             End If
 
-            If GeneralExtraDataDictionary.ContainsKey(_bank.GLKeyNumber & "NextCheckNumber") Then
-                GeneralExtraDataDictionary(_bank.GLKeyNumber & "NextCheckNumber").Data1 = TECheckNumber.Text.Trim()
-                GeneralExtraDataDictionary(_bank.GLKeyNumber & "NextCheckNumber").Save()
+            If SharedObjects.GeneralExtraDataDictionary.ContainsKey(_bank.GLKeyNumber & "NextCheckNumber") Then
+                SharedObjects.GeneralExtraDataDictionary(_bank.GLKeyNumber & "NextCheckNumber").Data1 = TECheckNumber.Text.Trim()
+                SharedObjects.GeneralExtraDataDictionary(_bank.GLKeyNumber & "NextCheckNumber").Save()
             Else
                 Dim eData As New ExtraData()
 
@@ -588,12 +588,12 @@ Public Class FrmCreateACHFile
                 eData.Data2 = " "
                 eData.SchoolId = -1
                 eData.Save()
-                GeneralExtraDataDictionary.Add(_bank.GLKeyNumber & "NextCheckNumber", eData)
+                SharedObjects.GeneralExtraDataDictionary.Add(_bank.GLKeyNumber & "NextCheckNumber", eData)
             End If
 
-            If GeneralExtraDataDictionary.ContainsKey("Folder") Then
-                GeneralExtraDataDictionary("Folder").Data1 = TEFolder.Text.Trim()
-                GeneralExtraDataDictionary("Folder").Save()
+            If SharedObjects.GeneralExtraDataDictionary.ContainsKey("Folder") Then
+                SharedObjects.GeneralExtraDataDictionary("Folder").Data1 = TEFolder.Text.Trim()
+                SharedObjects.GeneralExtraDataDictionary("Folder").Save()
             Else
                 Dim eData As New ExtraData()
 
@@ -604,22 +604,22 @@ Public Class FrmCreateACHFile
                 eData.Data2 = " "
                 eData.SchoolId = -1
                 eData.Save()
-                GeneralExtraDataDictionary.Add("Folder", eData)
+                SharedObjects.GeneralExtraDataDictionary.Add("Folder", eData)
             End If
 
             ' Caps the value at 35, the last index of MODIFIER_KEY_STRING. Once there, every later
             ' file uses the last character.
-            If FileModifierID < 35 Then
-                FileModifierID += 1
+            If SharedObjects.FileModifierID < 35 Then
+                SharedObjects.FileModifierID += 1
             End If
 
             'Do file creation data here
-            If GeneralExtraDataDictionary.ContainsKey("FMI_" & _bank.CompanyIDNumber) Then
-                With GeneralExtraDataDictionary("FMI_" & _bank.CompanyIDNumber)
+            If SharedObjects.GeneralExtraDataDictionary.ContainsKey("FMI_" & _bank.CompanyIDNumber) Then
+                With SharedObjects.GeneralExtraDataDictionary("FMI_" & _bank.CompanyIDNumber)
                     .Data1 = Now.Date.ToString("dd MMM yyyy")
                 End With
-                GeneralExtraDataDictionary("FMI_" & _bank.CompanyIDNumber).Data2 = CStr(FileModifierID)
-                GeneralExtraDataDictionary("FMI_" & _bank.CompanyIDNumber).Save()
+                SharedObjects.GeneralExtraDataDictionary("FMI_" & _bank.CompanyIDNumber).Data2 = CStr(SharedObjects.FileModifierID)
+                SharedObjects.GeneralExtraDataDictionary("FMI_" & _bank.CompanyIDNumber).Save()
             Else
                 Dim eData As New ExtraData()
 
@@ -630,10 +630,10 @@ Public Class FrmCreateACHFile
                 With eData
                     .Data1 = Now.Date.ToString("dd MMM yyyy")
                 End With
-                eData.Data2 = CStr(FileModifierID)
+                eData.Data2 = CStr(SharedObjects.FileModifierID)
                 eData.SchoolId = -1
                 eData.Save()
-                GeneralExtraDataDictionary.Add("FMI_" & _bank.CompanyIDNumber, eData)
+                SharedObjects.GeneralExtraDataDictionary.Add("FMI_" & _bank.CompanyIDNumber, eData)
             End If
 
         Catch ex As Exception
@@ -716,10 +716,10 @@ Public Class FrmCreateACHFile
 
     Private Sub CreateDirectDepositFile(ByVal dataStr As String)
         Try
-            Dim filePath As String = $"{TEFolder.Text.Trim}\ACH_{School.Code}_{Now.ToString("yyyyMMddHHmmss")}.txt"
+            Dim filePath As String = $"{TEFolder.Text.Trim}\ACH_{SharedObjects.School.Code}_{Now.ToString("yyyyMMddHHmmss")}.txt"
             ' The TESTACH_ prefix keeps test files distinguishable from live files in the same
             ' folder.
-            If CkeTestNoPrint.Checked OrElse CkeTestWithPrint.Checked Then filePath = $"{TEFolder.Text.Trim}\TESTACH_{School.Code}_{Now.ToString("yyyyMMddHHmmss")}.txt"
+            If CkeTestNoPrint.Checked OrElse CkeTestWithPrint.Checked Then filePath = $"{TEFolder.Text.Trim}\TESTACH_{SharedObjects.School.Code}_{Now.ToString("yyyyMMddHHmmss")}.txt"
             Using sw As New StreamWriter(filePath, False)
                 sw.Write(dataStr)
             End Using
@@ -742,10 +742,10 @@ Public Class FrmCreateACHFile
             If bankAccountName.Length > 23 Then bankAccountName = bankAccountName.Substring(0, 23)
 
             ' Without a saved FMI record the modifier starts at 0.
-            If GeneralExtraDataDictionary.ContainsKey("FMI_" & _bank.CompanyIDNumber) Then
-                FileModifierID = CInt(GeneralExtraDataDictionary("FMI_" & _bank.CompanyIDNumber).Data2)
+            If SharedObjects.GeneralExtraDataDictionary.ContainsKey("FMI_" & _bank.CompanyIDNumber) Then
+                SharedObjects.FileModifierID = CInt(SharedObjects.GeneralExtraDataDictionary("FMI_" & _bank.CompanyIDNumber).Data2)
             Else
-                FileModifierID = 0
+                SharedObjects.FileModifierID = 0
             End If
 
             ' NACHA file header: record type 1 and priority 01, blank plus routing number, company
@@ -756,7 +756,7 @@ Public Class FrmCreateACHFile
                                  _bank.CompanyIDNumber,
                                  Now.Date.ToString("yyMMdd"),
                                  Now.ToString("HHmm"),
-                                 MODIFIER_KEY_STRING.Substring(FileModifierID, 1),
+                                 MODIFIER_KEY_STRING.Substring(SharedObjects.FileModifierID, 1),
                                  bankName.ToUpper,
                                  bankAccountName.ToUpper(),
                                  " ")
@@ -905,7 +905,7 @@ Public Class FrmCreateACHFile
         ' Returns True either when the date is inside the GL limit or when the user accepts a date
         ' outside it.
         If DESettlementDate.DateTime.Date < GLLimitMinDate() OrElse DESettlementDate.DateTime.Date > GLLimitMaxDate() Then
-            msg += String.Format("The Print Date of {0} is outside of the GL Post Date Limit of '{1}'.{2}", DESettlementDate.DateTime.ToShortDateString, GLLimit, Environment.NewLine)
+            msg += String.Format("The Print Date of {0} is outside of the GL Post Date Limit of '{1}'.{2}", DESettlementDate.DateTime.ToShortDateString, SharedObjects.GLLimit, Environment.NewLine)
         End If
 
         If msg.Trim.Length > 0 Then
@@ -923,7 +923,7 @@ Public Class FrmCreateACHFile
     Private Function GLLimitMinDate() As DateTime
         Try
             ' Matched case-insensitively against "three months", "one year" and "ten years".
-            Select Case GLLimit.ToLower
+            Select Case SharedObjects.GLLimit.ToLower
                 Case "three months" : Return Today.Date.AddMonths(-3)
                 Case "one year" : Return Today.Date.AddMonths(-12)
                 Case "ten years" : Return Today.Date.AddMonths(-120)
@@ -937,7 +937,7 @@ Public Class FrmCreateACHFile
 
     Private Function GLLimitMaxDate() As DateTime
         Try
-            Select Case GLLimit.ToLower
+            Select Case SharedObjects.GLLimit.ToLower
                 Case "three months" : Return Today.Date.AddMonths(3)
                 Case "one year" : Return Today.Date.AddMonths(12)
                 Case "ten years" : Return Today.Date.AddMonths(120)
@@ -951,7 +951,7 @@ Public Class FrmCreateACHFile
 
     Private Sub DoLogEvent(ByVal msg As String)
 
-        EventLog.RecordEvent(EventLogSeverity.Information, EventLogType.Application, EventLogComponent.Payroll, ZalnevelUser.ZalneVelUserId, School.SchoolId, msg)
+        EventLog.RecordEvent(EventLogSeverity.Information, EventLogType.Application, EventLogComponent.Payroll, SharedObjects.ZalnevelUser.ZalneVelUserId, SharedObjects.School.SchoolId, msg)
 
     End Sub
 

@@ -79,10 +79,10 @@ Public Class FrmEmployeeAccountSetup
         ' SelectedIndex in LoadScreen can enable Save. It is turned off here so the form opens
         ' with no pending changes.
         BtnSave.Enabled = False
-        If EmployeeExtraDataDictionary.ContainsKey(_employeeBatchPrintCheck.PersonID) Then
+        If SharedObjects.EmployeeExtraDataDictionary.ContainsKey(_employeeBatchPrintCheck.PersonID) Then
             ' Delete is offered only when a stored record exists for this person with a positive
             ' key.
-            If EmployeeExtraDataDictionary.Item(_employeeBatchPrintCheck.PersonID).ExtrasDataIdPk > 0 Then
+            If SharedObjects.EmployeeExtraDataDictionary.Item(_employeeBatchPrintCheck.PersonID).ExtrasDataIdPk > 0 Then
                 BtnDelete.Enabled = True
                 Exit Sub
             End If
@@ -143,8 +143,8 @@ Public Class FrmEmployeeAccountSetup
             ' An existing entry is updated in place. A new entry is added to the dictionary only
             ' after its Save returns, so a failed insert leaves no entry and the next Save tries
             ' the insert again.
-            If EmployeeExtraDataDictionary.ContainsKey(employeeBatchPrintCheck.PersonID) Then
-                Dim employeeExtraData As ExtraData = EmployeeExtraDataDictionary.Item(employeeBatchPrintCheck.PersonID)
+            If SharedObjects.EmployeeExtraDataDictionary.ContainsKey(employeeBatchPrintCheck.PersonID) Then
+                Dim employeeExtraData As ExtraData = SharedObjects.EmployeeExtraDataDictionary.Item(employeeBatchPrintCheck.PersonID)
                 employeeExtraData.Data1 = ExtraData.Encrypt(employeeBatchPrintCheck.RoutingNumber, employeeBatchPrintCheck.PersonID)
                 employeeExtraData.Data2 = employeeBatchPrintCheck.CodeData2
                 employeeExtraData.Save()
@@ -157,7 +157,7 @@ Public Class FrmEmployeeAccountSetup
                 employeeExtraData.Data1 = ExtraData.Encrypt(employeeBatchPrintCheck.RoutingNumber, employeeBatchPrintCheck.PersonID)
                 employeeExtraData.Data2 = employeeBatchPrintCheck.CodeData2
                 employeeExtraData.Save()
-                EmployeeExtraDataDictionary.Add(employeeBatchPrintCheck.PersonID, employeeExtraData)
+                SharedObjects.EmployeeExtraDataDictionary.Add(employeeBatchPrintCheck.PersonID, employeeExtraData)
             End If
 
             employeeBatchPrintCheck = Nothing
@@ -168,13 +168,13 @@ Public Class FrmEmployeeAccountSetup
             _teAccountNumberEdited = False
             If Not TEAccountNumber.Text.Contains("*") Then _teAccountNumberHidden = TEAccountNumber.Text.Trim
 
-            TEAccountNumber.Text = MaskField(_teAccountNumberHidden)
+            TEAccountNumber.Text = SharedObjects.MaskField(_teAccountNumberHidden)
 
             Call EventLog.RecordEvent(EventLogSeverity.Information,
                                       EventLogType.Application,
                                       EventLogComponent.Payroll,
-                                      ZalnevelUser.ZalneVelUserId,
-                                      School.SchoolId,
+                                      SharedObjects.ZalnevelUser.ZalneVelUserId,
+                                      SharedObjects.School.SchoolId,
                                       "User inserted or updated direct deposit information for " & lblHeader.Text)
 
             HasChanged = True
@@ -201,11 +201,11 @@ Public Class FrmEmployeeAccountSetup
 
             ' The stored record is marked for deletion and saved before its dictionary entry is
             ' removed. With no stored record, only the in-memory fields below are cleared.
-            If EmployeeExtraDataDictionary.ContainsKey(_employeeBatchPrintCheck.PersonID) Then
-                Dim employeeExtraData As ExtraData = EmployeeExtraDataDictionary.Item(_employeeBatchPrintCheck.PersonID)
+            If SharedObjects.EmployeeExtraDataDictionary.ContainsKey(_employeeBatchPrintCheck.PersonID) Then
+                Dim employeeExtraData As ExtraData = SharedObjects.EmployeeExtraDataDictionary.Item(_employeeBatchPrintCheck.PersonID)
                 employeeExtraData.Delete = True
                 employeeExtraData.Save()
-                EmployeeExtraDataDictionary.Remove(_employeeBatchPrintCheck.PersonID)
+                SharedObjects.EmployeeExtraDataDictionary.Remove(_employeeBatchPrintCheck.PersonID)
             End If
 
             Dim EmployeeBatchPrintCheck As BatchPrintCheck = _employeeBatchPrintCheck
@@ -223,8 +223,8 @@ Public Class FrmEmployeeAccountSetup
             EventLog.RecordEvent(EventLogSeverity.Information,
                   EventLogType.Application,
                   EventLogComponent.Payroll,
-                  ZalnevelUser.ZalneVelUserId,
-                  School.SchoolId,
+                  SharedObjects.ZalnevelUser.ZalneVelUserId,
+                  SharedObjects.School.SchoolId,
                   "User deleted direct deposit information for " & lblHeader.Text)
 
             HasChanged = True
@@ -347,7 +347,7 @@ Public Class FrmEmployeeAccountSetup
             _teAccountNumberHidden = employeeBatchPrintCheck.AccountNumberHidden
             ' An empty account number leaves the box blank instead of showing a mask.
             If Not String.IsNullOrEmpty(employeeBatchPrintCheck.AccountNumber) Then
-                TEAccountNumber.Text = MaskField(employeeBatchPrintCheck.AccountNumber)
+                TEAccountNumber.Text = SharedObjects.MaskField(employeeBatchPrintCheck.AccountNumber)
             End If
             TEAcountHolderPhone.Text = employeeBatchPrintCheck.AccountHolderPhone
             TEBankName.Text = employeeBatchPrintCheck.BankName

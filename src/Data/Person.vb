@@ -329,7 +329,7 @@ Namespace Data
         ''' <param name="personID">PersonID to load</param>
         ''' <returns></returns>
         ''' <remarks></remarks>
-        Public Shared Function Load(ByVal personID As Integer) As Person
+        Public Overloads Shared Function Load(ByVal personID As Integer) As Person
             Dim user As New Person
             ' If no single row matches, the returned object keeps its defaults instead of failing.
             user.PrimaryKey = personID
@@ -345,7 +345,7 @@ Namespace Data
         ''' <param name="loadAllCollections">Not used</param>
         ''' <returns></returns>
         ''' <remarks></remarks>
-        Public Shared Function Load(ByVal personId As Integer, ByVal loadAllCollections As Boolean) As Person
+        Public Overloads Shared Function Load(ByVal personId As Integer, ByVal loadAllCollections As Boolean) As Person
             ' Both flags are ignored; they are passed on only to reach the three-argument
             ' overload.
             Return Load(personId, loadAllCollections, loadAllCollections)
@@ -359,7 +359,7 @@ Namespace Data
         ''' <param name="loadPhoneNumbers">Not used</param>
         ''' <returns></returns>
         ''' <remarks></remarks>
-        Public Shared Function Load(ByVal personId As Integer, ByVal loadAddresses As Boolean, ByVal loadPhoneNumbers As Boolean) As Person
+        Public Overloads Shared Function Load(ByVal personId As Integer, ByVal loadAddresses As Boolean, ByVal loadPhoneNumbers As Boolean) As Person
             Dim user As New Person
             ' Behaves like Load(personID); the address and phone flags have no effect.
             user.PersonId = personId

@@ -116,7 +116,7 @@ Namespace Data
         ''' </summary>
         ''' <returns></returns>
         ''' <remarks></remarks>
-        Public Shared Function Load(ByVal personId As Integer) As PersonConfidential
+        Public Overloads Shared Function Load(ByVal personId As Integer) As PersonConfidential
             Dim piConfidential As PersonConfidential
 
             Dim confidential As New PersonConfidential(personId)

@@ -233,7 +233,7 @@ Namespace Data
         ''' <summary>
         ''' Get a ZalneVel User - throw an exception if not found
         ''' </summary>
-        Public Shared Function Load(ByVal zalnevelUserID As Integer) As ZalneVelUser
+        Public Overloads Shared Function Load(ByVal zalnevelUserID As Integer) As ZalneVelUser
             Dim user As New ZalneVelUser
             ' Goes through ZalneVelUserId, which clears the new flag. A missing row throws
             ' DBConcurrencyException from Load.

@@ -24,7 +24,7 @@ Public Class PPDEntryDetailRecord
             ' DFIAccountNumberHidden keeps the account number as read, and it is the value
             ' ToString writes back. DFIAccountNumber gets the MaskField result for display.
             Me.DFIAccountNumberHidden = fields(3)
-            Me.DFIAccountNumber = PayrollDirectDeposit.Support.SharedObjects.MaskField(fields(3))
+            Me.DFIAccountNumber = PayrollDirectDeposit.SharedObjects.MaskField(fields(3))
             'Amount does not have a decimal point in the NACHA text file. The last two digits are always the cents amounts.
             'E.g. $2700.87 is shown as 000000270087
             Me.Amount = (CDec(fields(4)) / 100).ToString("0.00")
