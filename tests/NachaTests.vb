@@ -55,14 +55,14 @@ Public Class NachaTests
     Public Sub UnknownRecordTypeStopsTheReadWithItsMessage()
         File.WriteAllLines(_path, {HeaderLine, "7" & Space(93)})
 
-        Dim ex = Assert.Throws(Of Exception)(Sub() Call New NachaReader(_path))
+        Dim ex = Assert.Throws(Of Exception)(Function() New NachaReader(_path))
         Assert.That(ex.Message, Iz.EqualTo("The number 7 is not a valid NACHA record Type for this reader."))
     End Sub
 
     <Test>
     Public Sub RecordWithWrongFieldCountIsRefused()
-        Assert.Throws(Of ArgumentException)(Sub() Call New PPDEntryDetailRecord({"6", "22"}))
-        Assert.Throws(Of ArgumentException)(Sub() Call New FileControlRecord({"9"}))
+        Assert.Throws(Of ArgumentException)(Function() New PPDEntryDetailRecord({"6", "22"}))
+        Assert.Throws(Of ArgumentException)(Function() New FileControlRecord({"9"}))
     End Sub
 
 End Class

@@ -29,13 +29,9 @@ Class TdsSession
     Sub Run()
         Try
             Do
-                Dim type As Byte, status As Byte
-                Dim r As New BinaryReader(New MemoryStream(ReadMessage(type, status)))
-                Console.WriteLine("TRACE type={0} status={1} tx={2}", type, status, _tx IsNot Nothing)
-                If (status And &H18) <> 0 Then ' RESETCONNECTION(SKIPTRAN) of a pooled connection: drop its transaction, acknowledge
-                    If (status And &H8) <> 0 AndAlso _tx IsNot Nothing Then _tx.Rollback() : _tx = Nothing
-                    EnvChange(18, New Byte() {}, New Byte() {})
-                End If
+                Dim type As Byte
+                Dim r As New BinaryReader(New MemoryStream(ReadMessage(type)))
+                ' RESETCONNECTION (pooled connection reused) needs nothing here: the client itself rolls back a transaction it left open.
                 Try
                     Select Case type
                         Case 18 : PreLogin()
@@ -60,11 +56,11 @@ Class TdsSession
     End Sub
 
     ' ---- packets ----
-    Function ReadMessage(ByRef type As Byte, ByRef status As Byte) As Byte()
+    Function ReadMessage(ByRef type As Byte) As Byte()
         Dim body As New MemoryStream(), hdr(7) As Byte
         Do
             _net.ReadExactly(hdr, 0, 8)
-            type = hdr(0) : status = status Or hdr(1)
+            type = hdr(0)
             Dim data((CInt(hdr(2)) << 8 Or hdr(3)) - 9) As Byte
             _net.ReadExactly(data, 0, data.Length)
             body.Write(data, 0, data.Length)

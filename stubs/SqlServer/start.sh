@@ -23,11 +23,11 @@ fi
 
 # The previous listener (if any) goes first: it holds connections to the database about to be re-created.
 PIDFILE="$PGDATA/sqlstandin.pid"
-if [ -f "$PIDFILE" ] && kill -0 "$(cat "$PIDFILE")" 2>/dev/null; then
+if [ -f "$PIDFILE" ] && grep -qs SqlServerStandIn "/proc/$(cat "$PIDFILE")/cmdline"; then
   kill "$(cat "$PIDFILE")"; while kill -0 "$(cat "$PIDFILE")" 2>/dev/null; do sleep 0.1; done
 fi
 
-PSQL=(psql -X -q -h 127.0.0.1 -p "$PGPORT" -U postgres -v ON_ERROR_STOP=1)
+PSQL=(env PGOPTIONS="-c client_min_messages=warning" psql -X -q -h 127.0.0.1 -p "$PGPORT" -U postgres -v ON_ERROR_STOP=1)
 "${PSQL[@]}" -d postgres -c "DROP DATABASE IF EXISTS payroll WITH (FORCE)" -c "CREATE DATABASE payroll"
 for f in "$HERE/sql/schema.sql" "$HERE/sql/sample.sql"; do
   if [ -f "$f" ]; then "${PSQL[@]}" -d payroll -f "$f" >/dev/null; fi
