@@ -306,23 +306,21 @@ Namespace DevExpress.XtraEditors
             End Set
         End Property
 
-        ''' <summary>Changes the value; a user change can be cancelled by EditValueChanging. Returns whether it was taken.</summary>
-        Private Function SetValue(newValue As Object, byUser As Boolean) As Boolean
-            If Not Object.Equals(newValue, _value) Then
-                If byUser Then
-                    Dim e As New ChangingEventArgs(_value, newValue)
-                    RaiseEvent EditValueChanging(Me, e)
-                    If e.Cancel Then ShowValue() : Return False
-                End If
-                _value = newValue
-                If Not Properties.IsLoading Then
-                    RaiseEvent EditValueChanged(Me, EventArgs.Empty)
-                    RaiseEvent DateTimeChanged(Me, EventArgs.Empty)
-                End If
+        ''' <summary>Changes the value; a user change can be cancelled by EditValueChanging.</summary>
+        Private Sub SetValue(newValue As Object, byUser As Boolean)
+            If Not Object.Equals(newValue, _value) AndAlso byUser Then
+                Dim e As New ChangingEventArgs(_value, newValue)
+                RaiseEvent EditValueChanging(Me, e)
+                If e.Cancel Then newValue = _value
             End If
+            Dim changed As Boolean = Not Object.Equals(newValue, _value)
+            _value = newValue
             ShowValue()
-            Return True
-        End Function
+            If changed AndAlso Not Properties.IsLoading Then
+                RaiseEvent EditValueChanged(Me, EventArgs.Empty)
+                RaiseEvent DateTimeChanged(Me, EventArgs.Empty)
+            End If
+        End Sub
 
         Private Sub ShowValue()
             Edit.Text = If(_value Is Nothing, "", CDate(_value).ToShortDateString())

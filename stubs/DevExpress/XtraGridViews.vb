@@ -138,7 +138,17 @@ Namespace DevExpress.XtraGrid.Views.Grid
     End Class
 
     Public Class GridOptionsSelection
-        Public Property EnableAppearanceFocusedRow As Boolean = True
+        Friend View As BaseView
+        Private _enable As Boolean = True
+        Public Property EnableAppearanceFocusedRow As Boolean
+            Get
+                Return _enable
+            End Get
+            Set(value As Boolean)
+                _enable = value
+                If View IsNot Nothing Then View.Invalidate()
+            End Set
+        End Property
     End Class
 
     Public Class GridViewAppearances
@@ -248,6 +258,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
         Public Sub New()
             FormatConditions = New StyleFormatConditionCollection(Me)
             SortInfo = New GridColumnSortInfoCollection(Me)
+            OptionsSelection.View = Me
             For Each a As AppearanceObject In Appearance.All
                 AddHandler a.Changed, Sub(s, e) Invalidate()
             Next
