@@ -1,0 +1,21 @@
+Imports PayrollDirectDeposit.Data
+Imports PayrollDirectDeposit.DataAccessLayer
+
+''' <summary>
+''' Points the program at the SQL Server stand-in (tests/run.sh starts it with the sample school) and
+''' loads the shared objects the way FrmSplash does for user 1 at school 1.
+''' </summary>
+Friend Module TestDatabase
+
+    Friend ReadOnly ConnectionString As String =
+        If(Environment.GetEnvironmentVariable("PAYROLL_CONNECTION"), "Data Source=127.0.0.1,14330;Initial Catalog=payroll;User ID=sa;Password=sa")
+
+    Friend Sub LoadAsSplash(Optional userId As Integer = 1)
+        DatabaseHelper.DatabaseConnection = ConnectionString
+        SharedObjects.School = School.Load(1)
+        SharedObjects.ZalnevelUser = ZalneVelUser.Load(userId)
+        SharedObjects.GLLimit = OptionsRegion.Load_Value_ByDescriptionRegion("GL_PostDateLimit", SharedObjects.School.RegionId).Trim
+        Collections.ExtraDataCollections.GetExtrasDataRecords()
+    End Sub
+
+End Module
