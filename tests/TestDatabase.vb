@@ -18,4 +18,15 @@ Friend Module TestDatabase
         Collections.ExtraDataCollections.GetExtrasDataRecords()
     End Sub
 
+    ''' <summary>
+    ''' Restarts the stand-in on a fresh copy of the sample, for a test that changes rows other tests read.
+    ''' </summary>
+    Friend Sub ReloadSample()
+        Using start As Process = Process.Start(New ProcessStartInfo("bash", "stubs/SqlServer/start.sh") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            start.StandardOutput.ReadToEnd()
+            start.WaitForExit()
+        End Using
+        DatabaseHelper.ClearConnectionPools()
+    End Sub
+
 End Module
