@@ -1,13 +1,13 @@
 #!/bin/bash
 # Starts the SQL Server stand-in: PostgreSQL 15 (data in /tmp/payroll-pg, 127.0.0.1:5433) with a fresh "payroll" database
 # loaded from sql/schema.sql and sql/sample.sql, and the TDS listener (SqlServerStandIn) on 127.0.0.1:14330.
-# Usage: stubs/SqlServer/start.sh [tds port]. Environment: PAYROLL_PGDATA, SQLSTANDIN_PROCS (procedure files folder).
+# Usage: stubs/SqlServer/start.sh [tds port]. Environment: PAYROLL_PGDATA, PAYROLL_PGPORT, PAYROLL_TDSPORT, SQLSTANDIN_PROCS (procedure files folder).
 set -e
 HERE="$(cd "$(dirname "$0")" && pwd)"
 PGBIN=/usr/lib/postgresql/15/bin
 PGDATA="${PAYROLL_PGDATA:-/tmp/payroll-pg}"
-PGPORT=5433
-TDSPORT="${1:-14330}"
+PGPORT="${PAYROLL_PGPORT:-5433}"
+TDSPORT="${1:-${PAYROLL_TDSPORT:-14330}}"
 PROCS="${SQLSTANDIN_PROCS:-$HERE/sql/procs}"
 PGCONN="Host=127.0.0.1;Port=$PGPORT;Username=postgres;Database=payroll"
 as_pg() { if [ "$(id -u)" = 0 ]; then su postgres -s /bin/bash -c "cd /tmp && $*"; else bash -c "$*"; fi; }
