@@ -212,10 +212,11 @@ Public Class FrmPrenote
         ' MinValue stops a settlement date earlier than that next weekday from being picked.
         DESettlementDate.Properties.MinValue = startDate
         DEDecsriptiveDate.DateTime = Now.Date
-        ' The batch number is stored per bank account under "Batch_" plus its key. It defaults to
-        ' "1".
-        If SharedObjects.GeneralExtraDataDictionary.ContainsKey("Batch_" & CType(LueCheckBook.SelectedItem, BasicItem).PrimaryKey) Then
-            TEBatchNumber.Text = SharedObjects.GeneralExtraDataDictionary.Item("Batch_" & CType(LueCheckBook.SelectedItem, BasicItem).PrimaryKey).Data1
+        ' The batch number is the one the ACH run saved under "Batch_" plus the bank's company ID.
+        ' It defaults to "1".
+        Dim batchKey As String = "Batch_" & SharedObjects.DirectDepositBankAccounts(CType(LueCheckBook.SelectedItem, BasicItem).PrimaryKey).CompanyIDNumber
+        If SharedObjects.GeneralExtraDataDictionary.ContainsKey(batchKey) Then
+            TEBatchNumber.Text = SharedObjects.GeneralExtraDataDictionary.Item(batchKey).Data1
         Else
             TEBatchNumber.Text = "1"
         End If
