@@ -131,6 +131,32 @@ Namespace DevExpress.XtraEditors
                 _toolTip = value : EditorToolTip.SetText(value, Me)
             End Set
         End Property
+        ' Mono does not move a hidden anchored control when its form is resized (WinForms does), so a
+        ' button that a form shows later keeps its distances to the form's edges here and takes them up
+        ' when it is shown.
+        Private _distRight, _distBottom As Integer
+        Protected Overrides Sub OnLocationChanged(e As EventArgs)
+            MyBase.OnLocationChanged(e) : KeepDistances()
+        End Sub
+        Protected Overrides Sub OnSizeChanged(e As EventArgs)
+            MyBase.OnSizeChanged(e) : KeepDistances()
+        End Sub
+        Protected Overrides Sub OnParentChanged(e As EventArgs)
+            MyBase.OnParentChanged(e) : KeepDistances()
+        End Sub
+        Private Sub KeepDistances()
+            If Parent Is Nothing Then Return
+            _distRight = Parent.ClientSize.Width - Right : _distBottom = Parent.ClientSize.Height - Bottom
+        End Sub
+        Protected Overrides Sub OnVisibleChanged(e As EventArgs)
+            If Visible AndAlso Parent IsNot Nothing Then
+                Dim x As Integer = Left, y As Integer = Top
+                If (Anchor And (AnchorStyles.Left Or AnchorStyles.Right)) = AnchorStyles.Right Then x = Parent.ClientSize.Width - _distRight - Width
+                If (Anchor And (AnchorStyles.Top Or AnchorStyles.Bottom)) = AnchorStyles.Bottom Then y = Parent.ClientSize.Height - _distBottom - Height
+                Location = New Point(x, y)
+            End If
+            MyBase.OnVisibleChanged(e)
+        End Sub
     End Class
 
     ''' <summary>A text label with appearance, border and auto-size modes (Vertical keeps the width and grows the height).</summary>
