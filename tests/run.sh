@@ -6,7 +6,11 @@ cd "$(dirname "$0")/.."
 export MONO_IOMAP=all
 if [ -z "${DISPLAY:-}" ]; then
   export DISPLAY=:99
-  pgrep -f "Xvfb :99" >/dev/null || { Xvfb :99 -screen 0 1280x1024x24 >/dev/null 2>&1 & sleep 2; openbox >/dev/null 2>&1 & }
+  if ! pgrep -f "Xvfb :99" >/dev/null; then
+    Xvfb :99 -screen 0 1280x1024x24 >/dev/null 2>&1 &
+    for _ in $(seq 50); do [ -S /tmp/.X11-unix/X99 ] && break; sleep 0.2; done
+    openbox >/dev/null 2>&1 & sleep 1
+  fi
 fi
 [ -f stubs/SqlServer/start.sh ] && { bash stubs/SqlServer/start.sh >/tmp/payroll-sqlserver-start.log 2>&1 || { cat /tmp/payroll-sqlserver-start.log; exit 1; }; }
 dotnet build tests/PayrollDirectDeposit.Tests.vbproj -nologo -v q -clp:ErrorsOnly || exit 1
