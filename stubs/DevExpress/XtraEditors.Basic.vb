@@ -174,6 +174,9 @@ Namespace DevExpress.XtraEditors
         Protected Overrides Sub OnTextChanged(e As EventArgs)
             MyBase.OnTextChanged(e) : FitHeight()
         End Sub
+        Public Overrides Function GetPreferredSize(proposedSize As Size) As Size
+            Return MyBase.GetPreferredSize(proposedSize) + Padding.Size
+        End Function
         Protected Overrides Sub OnFontChanged(e As EventArgs)
             MyBase.OnFontChanged(e) : FitHeight()
         End Sub
