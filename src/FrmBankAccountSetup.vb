@@ -27,7 +27,6 @@ Public Class FrmBankAccountSetup
         End If
 
         LblHeader.Text = zalnevelBankName
-        Me.Size = New Size(550, 286)
     End Sub
 
 #Region "Bank Accounts"

@@ -19,8 +19,6 @@ Public Class FrmEmplyeeList
       ' This call is required by the Windows Form Designer.
       InitializeComponent()
 
-      Size = New Size(606, 601)
-
    End Sub
 
    Private Sub FrmEmplyeeList_Load(sender As Object, e As EventArgs) Handles MyBase.Load
