@@ -118,7 +118,9 @@ Public Class FrmDirectDepositMain
 
     Private Sub FrmDirectDepositMain_HelpButtonClicked(sender As Object, e As CancelEventArgs) Handles Me.HelpButtonClicked
         Try
-            System.Diagnostics.Process.Start(String.Format(SharedObjects.BaseHelpSearchUriFormat, Me.Name))
+            Dim url As String = String.Format(SharedObjects.BaseHelpSearchUriFormat, Me.Name)
+            ' Mono on Linux no longer hands a URL to the desktop's opener itself, so xdg-open gets it there.
+            If Environment.OSVersion.Platform = PlatformID.Unix Then System.Diagnostics.Process.Start("xdg-open", url) Else System.Diagnostics.Process.Start(url)
         Catch ex As Exception
             System.Windows.Forms.MessageBox.Show("An unexpected error was encountered while launching the help link.", "Help", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
@@ -177,6 +179,8 @@ Public Class FrmDirectDepositMain
             Next
 
             GridView1.RefreshData()
+            ' The focused row may have changed authorization, so its read-only state is set again.
+            GridView1_FocusedRowChanged(Nothing, Nothing)
             RecalculateSelected()
             SetStatus()
 
