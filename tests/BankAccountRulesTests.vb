@@ -1,0 +1,78 @@
+Imports PayrollDirectDeposit.Data
+
+''' <summary>
+''' The rules the paycheck list and the bank set-ups rest on: when a paycheck row may go by direct deposit,
+''' when a checkbook's account is complete, and what the bank account form says about a bad entry.
+''' </summary>
+<TestFixture>
+Public Class BankAccountRulesTests
+
+    Private Shared Function CompleteRow() As BatchPrintCheck
+        Return New BatchPrintCheck With {.PersonID = 103, .AccountNumber = "****3344", .RoutingNumber = "021000021",
+            .BankName = "CHASE BANK", .NameOnBankAccount = "AISHA KHAN", .PostDate = Today.AddDays(-365)}
+    End Function
+
+    <Test>
+    Public Sub RowIsAuthorizedOnlyWithACompleteSetUpPostedWithinAYear()
+        Assert.That(CompleteRow().IsDirectDepositAuthorized, Iz.True)
+        Assert.That(CompleteRow().ToolTipMessage, Iz.Empty)
+
+        Dim breaks As New Dictionary(Of String, Action(Of BatchPrintCheck)) From {
+            {"no person", Sub(c) c.PersonID = 0}, {"no account number", Sub(c) c.AccountNumber = " "},
+            {"eight-digit routing number", Sub(c) c.RoutingNumber = "02100002"}, {"no bank", Sub(c) c.BankName = ""},
+            {"no name on the account", Sub(c) c.NameOnBankAccount = ""}, {"posted 366 days ago", Sub(c) c.PostDate = Today.AddDays(-366)}}
+        For Each break In breaks
+            Dim row As BatchPrintCheck = CompleteRow()
+            break.Value.Invoke(row)
+            Assert.That(row.IsDirectDepositAuthorized, Iz.False, break.Key)
+            Assert.That(row.Highlight, Iz.False, break.Key)
+        Next
+
+        Dim unset As New BatchPrintCheck With {.PersonID = 103}
+        Assert.That(unset.ToolTipMessage, Iz.EqualTo("Employee Direct Deposit Configuration is not completed. " & Environment.NewLine & "The Post Date of is more then 365 day old."))
+    End Sub
+
+    <Test>
+    Public Sub CheckbookAccountIsAuthorizedOnlyWithATenDigitCompanyId()
+        Dim account As New DirectDepositBankAccount(11) With {.CompanyIDNumber = "1234567890", .NameOnBankAccount = "SUNSHINE LEARNING CENTER",
+            .BankName = "FIRST VALLEY BANK", .RoutingNumber = "021000021"}
+        Assert.That(account.IsBankAccountAuthorized, Iz.True)
+        account.CompanyIDNumber = "123456789"
+        Assert.That(account.IsBankAccountAuthorized, Iz.False, "nine digits, as checkbook 1030 has")
+        account.CompanyIDNumber = "1234567890"
+        account.GLKeyNumber = 0
+        Assert.That(account.IsBankAccountAuthorized, Iz.False, "no checkbook")
+    End Sub
+
+    <Test>
+    Public Sub BankFormRefusesABadRoutingNumberAndAShortCompanyId()
+        LoadAsSplash()
+        Using answers As New DialogAnswerer("No", "No", "No", "OK"), form As New FrmBankAccountSetup(10, "1010  Operating Checking")
+            form.Show()
+            form.TEBankName.Text = "FIRST NATIONAL"
+            form.TEAccountNumber.Text = "987654321"
+            form.TENameOnAccount.Text = "SUNSHINE LEARNING"
+            form.TECompanyID.Text = "123456789"
+            MainFormJobsTests.Run(form.TECompanyID, "OnValidated", EventArgs.Empty)
+            For Each routing As String In {"02100002", "021000022"}
+                form.TERoutingNumber.Text = routing
+                MainFormJobsTests.Run(form.TERoutingNumber, "OnValidated", EventArgs.Empty)
+            Next
+            Assert.That(answers.Messages, Iz.EqualTo({
+                "The Company ID Number must have 10 digits." & Environment.NewLine & "A bank's direct deposit configuration cannot be saved until the issue is corrected." & Environment.NewLine & Environment.NewLine & "Do you want to correct the Company ID Number now?",
+                "A valid nine digit Bank Routing Number is required." & Environment.NewLine & "A bank's direct deposit configuration cannot be saved until the issue is corrected." & Environment.NewLine & Environment.NewLine & "Do you want to correct the routing number now?",
+                "The Bank Routing Number has been incorrectly enter or contains an invalid character." & Environment.NewLine & "A bank's direct deposit configuration cannot be saved until the issue is corrected." & Environment.NewLine & Environment.NewLine & "Do you want to correct the routing number now?"}))
+            Assert.That(form.BtnSave.Enabled, Iz.False)
+
+            form.TECompanyID.Text = "1234567890"
+            Assert.That(form.BtnSave.Enabled, Iz.False, "the routing number is still wrong")
+            form.TERoutingNumber.Text = "021000021"
+            Assert.That(form.BtnSave.Enabled, Iz.True)
+            form.TEAccountNumber.Text = "*****4321"
+            form.BtnSave.PerformClick()
+            Assert.That(answers.Messages.Last(), Iz.EqualTo("The account number field contains an invalid character or has been incorrectly entered."))
+            Assert.That(form.TEAccountNumber.Text, Iz.Empty, "a half-masked number must be typed again")
+        End Using
+    End Sub
+
+End Class
