@@ -139,7 +139,7 @@ Public Class FrmBankAccountSetup
                 Else
                     .BankAccountNumberHidden = _teAccountNumberHidden
                 End If
-                .BankAccountNumber = TEAccountNumber.Text.Trim
+                .BankAccountNumber = .BankAccountNumberHidden
                 ' The index matches the radio items: 0 is Checking and 1 is Savings.
                 .AccountType = RadioGroup1.SelectedIndex
                 .BankName = TEBankName.Text.Trim

@@ -9,6 +9,7 @@ if [ -z "${DISPLAY:-}" ]; then
   pgrep -f "Xvfb :99" >/dev/null || { Xvfb :99 -screen 0 1280x1024x24 >/dev/null 2>&1 & sleep 2; }
 fi
 [ -f stubs/SqlServer/start.sh ] && { bash stubs/SqlServer/start.sh >/tmp/payroll-sqlserver-start.log 2>&1 || { cat /tmp/payroll-sqlserver-start.log; exit 1; }; }
+bash stubs/printer/start.sh || exit 1
 dotnet build tests/PayrollDirectDeposit.Tests.vbproj -nologo -v q -clp:ErrorsOnly || exit 1
 packages=$(dotnet nuget locals global-packages -l | sed 's/^[^:]*: *//')
 out=$(mktemp)
