@@ -61,7 +61,8 @@ Public Class AchRunTests
         Return If(Directory.Exists(PdfFolder), Directory.GetFiles(PdfFolder, "*.pdf"), New String() {})
     End Function
 
-    ''' <summary>The notices cups-pdf wrote since before, once the print queue is empty; each must be one letter page.</summary>
+    ''' <summary>The notices cups-pdf wrote since before, once the print queue is empty; each must be one letter page. Their
+    ''' text cannot be read back: under Mono the pages are blank (libgdiplus ignores Graphics.PageScale, see README).</summary>
     Private Shared Function NewNotices(before As String()) As String()
         Dim deadline As Date = Now.AddSeconds(60)
         Do While Now < deadline AndAlso Tool("lpstat", "-o").Trim() <> "" : Threading.Thread.Sleep(200) : Loop
