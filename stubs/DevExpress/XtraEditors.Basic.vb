@@ -40,6 +40,32 @@ Namespace DevExpress.XtraEditors
         End Function
     End Class
 
+    ''' <summary>The item list of an editor, which redraws the editor on every change.</summary>
+    Public Class EditorItemCollection(Of T)
+        Inherits System.Collections.ObjectModel.Collection(Of T)
+        Private ReadOnly _changed As Action
+        Friend Sub New(changed As Action)
+            _changed = changed
+        End Sub
+        Public Sub AddRange(items As IEnumerable(Of T))
+            For Each i In items
+                Add(i)
+            Next
+        End Sub
+        Protected Overrides Sub InsertItem(index As Integer, item As T)
+            MyBase.InsertItem(index, item) : _changed()
+        End Sub
+        Protected Overrides Sub RemoveItem(index As Integer)
+            MyBase.RemoveItem(index) : _changed()
+        End Sub
+        Protected Overrides Sub SetItem(index As Integer, item As T)
+            MyBase.SetItem(index, item) : _changed()
+        End Sub
+        Protected Overrides Sub ClearItems()
+            MyBase.ClearItems() : _changed()
+        End Sub
+    End Class
+
     ''' <summary>The ToolTip text of the editors, shown by one shared WinForms ToolTip.</summary>
     Friend NotInheritable Class EditorToolTip
         Private Shared _tip As System.Windows.Forms.ToolTip

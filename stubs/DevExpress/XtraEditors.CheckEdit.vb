@@ -52,27 +52,9 @@ Namespace DevExpress.XtraEditors
     End Class
 
     Partial Public Class RadioGroupItemCollection
-        Inherits System.Collections.ObjectModel.Collection(Of RadioGroupItem)
-        Private ReadOnly _owner As RadioGroup
+        Inherits EditorItemCollection(Of RadioGroupItem)
         Friend Sub New(owner As RadioGroup)
-            _owner = owner
-        End Sub
-        Public Sub AddRange(items As IEnumerable(Of RadioGroupItem))
-            For Each i In items
-                Add(i)
-            Next
-        End Sub
-        Protected Overrides Sub InsertItem(index As Integer, item As RadioGroupItem)
-            MyBase.InsertItem(index, item) : _owner.BuildButtons()
-        End Sub
-        Protected Overrides Sub RemoveItem(index As Integer)
-            MyBase.RemoveItem(index) : _owner.BuildButtons()
-        End Sub
-        Protected Overrides Sub SetItem(index As Integer, item As RadioGroupItem)
-            MyBase.SetItem(index, item) : _owner.BuildButtons()
-        End Sub
-        Protected Overrides Sub ClearItems()
-            MyBase.ClearItems() : _owner.BuildButtons()
+            MyBase.New(AddressOf owner.BuildButtons)
         End Sub
     End Class
 

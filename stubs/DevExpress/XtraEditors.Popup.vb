@@ -85,27 +85,9 @@ Namespace DevExpress.XtraEditors
 
     ''' <summary>The items of a ComboBoxEdit (any objects; shown by ToString).</summary>
     Partial Public Class ComboBoxItemCollection
-        Inherits System.Collections.ObjectModel.Collection(Of Object)
-        Private ReadOnly _owner As ComboBoxEdit
+        Inherits EditorItemCollection(Of Object)
         Friend Sub New(owner As ComboBoxEdit)
-            _owner = owner
-        End Sub
-        Public Sub AddRange(items As IEnumerable)
-            For Each o In items
-                Add(o)
-            Next
-        End Sub
-        Protected Overrides Sub InsertItem(index As Integer, item As Object)
-            MyBase.InsertItem(index, item) : _owner.ItemsChanged()
-        End Sub
-        Protected Overrides Sub RemoveItem(index As Integer)
-            MyBase.RemoveItem(index) : _owner.ItemsChanged()
-        End Sub
-        Protected Overrides Sub SetItem(index As Integer, item As Object)
-            MyBase.SetItem(index, item) : _owner.ItemsChanged()
-        End Sub
-        Protected Overrides Sub ClearItems()
-            MyBase.ClearItems() : _owner.ItemsChanged()
+            MyBase.New(AddressOf owner.ItemsChanged)
         End Sub
     End Class
 
