@@ -40,6 +40,8 @@ Public Class FrmDirectDepositMain
 
             Using splash As New FrmSplash
                 splash.ShowDialog()
+                ' Thrown only after the dialog has returned, so that the catches below can show their message.
+                If splash.StartupError IsNot Nothing Then Throw splash.StartupError
             End Using
 
             LoadCheckbooks()
@@ -60,10 +62,10 @@ Public Class FrmDirectDepositMain
                                                        "Error Message: " & ex.Message, "Error Loading", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Me.Close()
         Finally
-            ' This runs even when loading failed and the form is closing. It needs
-            ' SharedObjects.School to be set before the form loads.
-            lblSchoolName.Text = SharedObjects.School.SchoolName & " (" & SharedObjects.School.Code & ")"
-            lblDatabaseVersion.Text = "Zalnevel DB Version: " & SharedObjects.ZalnevelV10DatabaseVersion.ToString
+            ' This runs even when loading failed and the form is closing, when the school or the
+            ' version may never have loaded.
+            lblSchoolName.Text = SharedObjects.School?.SchoolName & " (" & SharedObjects.School?.Code & ")"
+            lblDatabaseVersion.Text = "Zalnevel DB Version: " & SharedObjects.ZalnevelV10DatabaseVersion?.ToString
             Cursor = Cursors.Default
         End Try
     End Sub

@@ -9,6 +9,8 @@ Imports Zalnevel.LockScreenHelper
 Public Class FrmSplash
 
     Private _schoolID, _userID As Integer
+    ''' <summary>The error that stopped Setup, kept for the caller to throw once ShowDialog has returned.</summary>
+    Friend StartupError As Exception
 
     Public Sub New()
         InitializeComponent()
@@ -67,11 +69,11 @@ Public Class FrmSplash
             Application.DoEvents()
             Setup()
         Catch ex As Exception
-            Throw
+            StartupError = ex
         Finally
             Cursor = Cursors.Default
             ' Runs in Finally, so the splash closes whether Setup succeeds or throws. Any error
-            ' still propagates to the caller.
+            ' is kept in StartupError for the caller.
             Me.Close()
         End Try
     End Sub
