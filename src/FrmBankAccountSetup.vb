@@ -279,6 +279,7 @@ Public Class FrmBankAccountSetup
                 TEAccountNumber.EditValueChanged,
                 TERoutingNumber.EditValueChanged,
                 TECompanyID.EditValueChanged,
+                TEComment.EditValueChanged,
                 RadioGroup1.EditValueChanged
 
         If BtnSave IsNot Nothing AndAlso Not _bankAccountInfo Is Nothing Then

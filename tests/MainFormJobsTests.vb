@@ -153,13 +153,18 @@ Public Class MainFormJobsTests
         End Using
 
         LoadAsSplash()
-        Using answers As New DialogAnswerer("Yes", "OK"), form As New FrmBankAccountSetup(10, "1010  Operating Checking")
+        Using answers As New DialogAnswerer("OK", "Yes", "OK"), form As New FrmBankAccountSetup(10, "1010  Operating Checking")
             form.Show()
             Assert.That(form.Controls.Cast(Of Control)().Where(Function(c) Not form.ClientRectangle.Contains(c.Bounds)), Iz.Empty, "every field fits on the form")
             Assert.That({form.TEBankName.Text, form.TERoutingNumber.Text, form.TEAccountNumber.Text, form.TECompanyID.Text, form.TENameOnAccount.Text},
                         Iz.EqualTo({"FIRST NATIONAL", "021000021", "*****4321", "1234567890", "SUNSHINE LEARNING"}))
             Assert.That(form.RadioGroup1.SelectedIndex, Iz.EqualTo(1), "savings")
             Assert.That(form.CkeIsOffsetAccount.Checked, Iz.True)
+            form.TEComment.Text = "PAYROLL ONLY"
+            Assert.That(form.BtnSave.Enabled, Iz.True, "a comment-only change can be saved")
+            form.BtnSave.PerformClick()
+            Collections.ExtraDataCollections.GetExtrasDataRecords()
+            Assert.That(SharedObjects.DirectDepositBankAccounts(10).Comment, Iz.EqualTo("PAYROLL ONLY"), "stored")
             form.BtnDelete.PerformClick()
             Assert.That(answers.Messages.Last(), Iz.EqualTo("Bank Information has been successfully deleted. "))
         End Using
