@@ -35,7 +35,7 @@ Public Class NachaTests
         Dim entry As PPDEntryDetailRecord = reader.PPDEntryDetailRecordList(0)
         Assert.That(entry.Amount, Iz.EqualTo("250.75"))
         Assert.That(entry.DFIAccountNumberHidden.Trim(), Iz.EqualTo("123456789"))
-        Assert.That(entry.DFIAccountNumber, Does.Not.Contain("1234"))
+        Assert.That(entry.DFIAccountNumber, Iz.EqualTo("*****6789"), "the padded field masked as its number")
         Assert.That(reader.BatchControlRecordItem.TotalCreditEntryDollarAmount, Iz.EqualTo("250.75"))
         Assert.That(reader.FileControlRecordItem.EntryHash, Iz.EqualTo("0007100001"))
     End Sub

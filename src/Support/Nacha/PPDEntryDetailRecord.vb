@@ -22,9 +22,10 @@ Public Class PPDEntryDetailRecord
             Me.TransactionCode = fields(1)
             Me.ReceivingDFIIndentification = fields(2)
             ' DFIAccountNumberHidden keeps the account number as read, and it is the value
-            ' ToString writes back. DFIAccountNumber gets the MaskField result for display.
+            ' ToString writes back. DFIAccountNumber gets the MaskField result of the trimmed
+            ' field for display.
             Me.DFIAccountNumberHidden = fields(3)
-            Me.DFIAccountNumber = PayrollDirectDeposit.SharedObjects.MaskField(fields(3))
+            Me.DFIAccountNumber = PayrollDirectDeposit.SharedObjects.MaskField(fields(3).Trim)
             'Amount does not have a decimal point in the NACHA text file. The last two digits are always the cents amounts.
             'E.g. $2700.87 is shown as 000000270087
             Me.Amount = (CDec(fields(4)) / 100).ToString("0.00")
