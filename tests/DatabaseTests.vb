@@ -60,6 +60,11 @@ Public Class DatabaseTests
         item.Save()
         Assert.That(item.ExtrasDataIdPk, Iz.GreaterThan(0))
 
+        ' A failed update must give back the pool's one connection for the next save.
+        DatabaseHelper.DatabaseConnection = ConnectionString & ";Max Pool Size=1;Connect Timeout=5"
+        item.KeyValue = Nothing
+        Assert.That(Sub() item.Save(), Throws.Exception, "no key")
+        item.KeyValue = "TestKey"
         item.Data1 = "two"
         item.Save()
         Collections.ExtraDataCollections.GetExtrasDataRecords()

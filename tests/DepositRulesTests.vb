@@ -14,6 +14,9 @@ Public Class DepositRulesTests
         Assert.That(RoutingNumber.ValidateRoutingNumber("07100001"), Iz.False, "eight digits")
         Assert.That(RoutingNumber.ValidateRoutingNumber("07100001A"), Iz.False, "not numeric")
         Assert.That(RoutingNumber.ValidateRoutingNumber("000000000"), Iz.False, "all zeros")
+        For Each signed As String In {"+71000013", " 71000013", ".71000013"}
+            Assert.That(RoutingNumber.ValidateRoutingNumber(signed), Iz.False, signed)
+        Next
     End Sub
 
     <Test>
@@ -23,6 +26,9 @@ Public Class DepositRulesTests
         Assert.That(encrypted, Does.Match("^[0-9A-F]+$"))
         Assert.That(ExtraData.Decrypt(encrypted, 42), Iz.EqualTo("123456789" & ChrW(30) & "JANE DOE"))
         Assert.That(ExtraData.Decrypt("not hex", 42), Iz.EqualTo("not hex"), "a plain stored value reads back as it is")
+        Assert.That(ExtraData.Decrypt("12345678", 42), Iz.EqualTo("12345678"), "so does a plain account number")
+        Dim accented As String = "JOS" & ChrW(201) & " PE" & ChrW(209) & "A"
+        Assert.That(ExtraData.Decrypt(ExtraData.Encrypt(accented, 42), 42), Iz.EqualTo(accented))
         Assert.Throws(Of ArgumentOutOfRangeException)(Sub() ExtraData.Encrypt("123", -1))
     End Sub
 

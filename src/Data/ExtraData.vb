@@ -92,6 +92,8 @@ Public Class ExtraData
     Catch ex As Exception
       access.Transaction.Rollback()
       Throw
+    Finally
+      access.Dispose()
     End Try
 
   End Sub
@@ -119,6 +121,8 @@ Public Class ExtraData
     Catch ex As Exception
       access.Transaction.Rollback()
       Throw
+    Finally
+      access.Dispose()
     End Try
 
   End Sub
@@ -169,11 +173,11 @@ Public Class ExtraData
     If value Is Nothing Then Throw New ArgumentNullException("value")
     If key < 0 Then Throw New ArgumentOutOfRangeException("key")
 
-    ' Non-ASCII characters become '?' before encryption. The bytes are written as upper-case hex
-    ' with the dashes removed, so {&H0A, &H1B} gives "0A1B".
+    ' The text is encrypted as UTF-8 bytes. The bytes are written as upper-case hex with the
+    ' dashes removed, so {&H0A, &H1B} gives "0A1B".
     Return BitConverter.ToString(
       EncryptionHelper.Encrypt(
-        System.Text.Encoding.ASCII.GetBytes(value), key)).Replace("-", "")
+        System.Text.Encoding.UTF8.GetBytes(value), key)).Replace("-", "")
 
   End Function
 
@@ -192,9 +196,9 @@ Public Class ExtraData
 
     ' If the record is not encrypted, then just return the original value
     Dim byteArray As Byte() = StringToByteArray(value)
-    ' Text that is not even-length hex yields Nothing and is returned unchanged, so stored plain
-    ' values still read back.
-    If byteArray IsNot Nothing Then
+    ' Text that is not even-length hex yields Nothing, and ciphertext is always whole 16-byte
+    ' blocks, so other text (such as a plain account number of digits) is returned unchanged.
+    If byteArray IsNot Nothing AndAlso byteArray.Length Mod 16 = 0 Then
       Return EncryptionHelper.Decrypt(byteArray, key)
     Else
       Return value  ' Maybe value is not encrypted

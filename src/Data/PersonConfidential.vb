@@ -82,7 +82,7 @@ Namespace Data
                     _visibleSSN = String.Empty
                 Else
                     'Check length and format
-                    If value.Length <> 11 OrElse value.Contains("-") = False Then
+                    If value.Length <> 11 OrElse Not value Like "###-##-####" Then
                         Throw New ArgumentOutOfRangeException("Value", "SSN format is invalid, needs to be ###-##-####")
                     End If
 
@@ -194,9 +194,8 @@ Namespace Data
                 Return False
             End If
 
-            ' Comparing with an object of another type throws instead of returning False.
             If Not TypeOf obj Is PersonConfidential Then
-                Throw New InvalidCastException
+                Return False
             End If
 
             Dim comp As PersonConfidential = CType(obj, PersonConfidential)

@@ -17,7 +17,7 @@ Namespace Data
             End If
 
             ' Make sure only numbers are present
-            If IsNumeric(numToCheck) = False Then
+            If Not numToCheck Like "#########" Then
                 Return False
             End If
             'fail if first digit is a 5 

@@ -110,7 +110,7 @@ Friend NotInheritable Class EncryptionHelper
             If Not aes Is Nothing Then aes.Clear()
         End Try
 
-        Return Encoding.ASCII.GetString(unencryptedData)
+        Return Encoding.UTF8.GetString(unencryptedData)
     End Function
 
     Friend Shared Sub ClearBytes(ByVal buffer As Byte())
