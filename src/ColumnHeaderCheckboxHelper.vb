@@ -107,7 +107,6 @@ Public NotInheritable Class ColumnHeaderCheckboxHelper
         End If
 
         ' remove event handlers
-        RemoveHandler CType(gridControl.Views(0), GridView).CustomDrawColumnHeader, AddressOf Generic_CustomDrawColumnHeader
         RemoveHandler gridControl.HandleDestroyed, AddressOf Generic_HandleDestroyed
 
         If _gridColumnKeys.ContainsKey(parentKey) Then
@@ -120,6 +119,8 @@ Public NotInheritable Class ColumnHeaderCheckboxHelper
             ' remove items from dictionary
             For Each dictionaryKey As String In temp
                 If _checkEditDictionary.ContainsKey(dictionaryKey) Then
+                    ' one draw handler was added for each column's entry
+                    RemoveHandler CType(gridControl.Views(0), GridView).CustomDrawColumnHeader, AddressOf Generic_CustomDrawColumnHeader
                     _checkEditDictionary.Remove(dictionaryKey)
                 End If
             Next

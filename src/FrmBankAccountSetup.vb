@@ -38,7 +38,7 @@ Public Class FrmBankAccountSetup
 
         Try
             ' Yes runs the save handler directly. If that handler stops on a validation message or
-            ' an error, e.Cancel stays False and the form still closes.
+            ' an error, the changes are still pending and the close is cancelled.
             If BtnSave.Enabled = True Then
                 Dim ans = XtraMessageBox.Show(
                     $"You have unsaved changed.{Environment.NewLine}{Environment.NewLine}" &
@@ -48,6 +48,7 @@ Public Class FrmBankAccountSetup
 
                 If ans = Windows.Forms.DialogResult.Yes Then
                     BtnSave_Click(Nothing, Nothing)
+                    e.Cancel = BtnSave.Enabled OrElse _teAccountNumberEdited
                 ElseIf ans = Windows.Forms.DialogResult.Cancel Then
                     e.Cancel = True
                 End If
@@ -150,7 +151,6 @@ Public Class FrmBankAccountSetup
                 .SchoolID = -1
             End With
             _bankAccountInfo.Save()
-            _teAccountNumberEdited = False
 
             ' Capture the real number before the next line replaces the field text with its mask.
             If Not TEAccountNumber.Text.Trim.Contains("*") Then
@@ -160,6 +160,8 @@ Public Class FrmBankAccountSetup
             ' Setting Text raises EditValueChanged, which recomputes BtnSave.Enabled. BtnSave is
             ' disabled later in this method, so that line must stay after this one.
             TEAccountNumber.Text = SharedObjects.MaskField(_teAccountNumberHidden)
+            ' Writing the mask back marks the field as edited, so the flag is reset after it.
+            _teAccountNumberEdited = False
 
             EventLog.RecordEvent(Support.EventLogSeverity.Information, Support.EventLogType.Application,
                                  Support.EventLogComponent.SystemConfiguration, SharedObjects.ZalnevelUser.ZalneVelUserId,
@@ -226,6 +228,7 @@ Public Class FrmBankAccountSetup
             BtnSave.Enabled = False
             Me.Close()
         Catch ex As Exception
+            _bankAccountInfo.ExtraDataItem.Delete = False
             XtraMessageBox.Show($"Unable to delete bank Information.{Environment.NewLine}" &
                                 $"{Environment.NewLine}" &
                                 $"Error Message: {ex.Message}",

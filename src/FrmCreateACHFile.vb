@@ -928,7 +928,7 @@ Public Class FrmCreateACHFile
                 Case "one year" : Return Today.Date.AddMonths(-12)
                 Case "ten years" : Return Today.Date.AddMonths(-120)
                 Case Else
-                    Return Today.Date.AddMonths(12)
+                    Return Today.Date.AddMonths(-12)
             End Select
         Catch ex As Exception
             Throw

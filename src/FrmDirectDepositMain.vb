@@ -285,7 +285,9 @@ Public Class FrmDirectDepositMain
                 ' reflect the checks as they are after the file was built.
                 If form._directDepositStatus = True Then
                     Dim b As Support.BasicItem = DirectCast(LueCheckBook.SelectedItem, Support.BasicItem)
+                    _selectedRecords = 0
                     LoadChecks(b.PrimaryKey)
+                    CECheckAll.Checked = False
                     SetStatus()
                 End If
             End Using
@@ -634,7 +636,7 @@ Public Class FrmDirectDepositMain
 
         ' The header box shows checked only when every authorized row is selected. With 3
         ' authorized rows and 3 selected it is checked; with 2 of 3 selected it is unchecked.
-        If _selectedRecords = _maxSelectableRecords Then
+        If _selectedRecords = _maxSelectableRecords AndAlso _maxSelectableRecords > 0 Then
             CECheckAll.Checked = True
         Else
             CECheckAll.Checked = False
@@ -685,7 +687,7 @@ Public Class FrmDirectDepositMain
                 ' isLocked is reset only when a splash was actually open.
                 isLocked = False
             End If
-            _formLoop.RestoreOpenFormPositions()
+            _formLoop?.RestoreOpenFormPositions()
         Else
             MyBase.WndProc(m)
         End If

@@ -83,6 +83,7 @@ Partial Class FrmEmployeeAccountSetup
         Me.TERoutingNumber.Name = "TERoutingNumber"
         Me.TERoutingNumber.Properties.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
         Me.TERoutingNumber.Properties.Mask.EditMask = "[0-9]{1,9}"
+        Me.TERoutingNumber.Properties.Mask.MaskType = DevExpress.XtraEditors.Mask.MaskType.RegEx
         Me.TERoutingNumber.Properties.MaxLength = 9
         Me.TERoutingNumber.Size = New System.Drawing.Size(144, 20)
         Me.TERoutingNumber.TabIndex = 1

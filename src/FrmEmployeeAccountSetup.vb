@@ -43,6 +43,9 @@ Public Class FrmEmployeeAccountSetup
                                                                   MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
                 If Results = DialogResult.Yes Then
                     BtnSave_Click(Nothing, Nothing)
+                    ' A save stopped by a message or an error leaves the changes pending, so the
+                    ' form stays open.
+                    e.Cancel = BtnSave.Enabled OrElse _teAccountNumberEdited
                 ElseIf Results = DialogResult.Cancel Then
                     e.Cancel = True
                 End If
@@ -162,13 +165,13 @@ Public Class FrmEmployeeAccountSetup
 
             employeeBatchPrintCheck = Nothing
 
-            ' The edited flag is reset and the stored copy refreshed before masking, so the box
-            ' shows the mask of the saved number. A later Save of the unchanged box then takes the
-            ' stored copy.
-            _teAccountNumberEdited = False
+            ' The stored copy is refreshed before masking, so the box shows the mask of the saved
+            ' number. Writing the mask marks the box as edited, so the flag is reset after it, and a
+            ' later Save of the unchanged box then takes the stored copy.
             If Not TEAccountNumber.Text.Contains("*") Then _teAccountNumberHidden = TEAccountNumber.Text.Trim
 
             TEAccountNumber.Text = SharedObjects.MaskField(_teAccountNumberHidden)
+            _teAccountNumberEdited = False
 
             Call EventLog.RecordEvent(EventLogSeverity.Information,
                                       EventLogType.Application,

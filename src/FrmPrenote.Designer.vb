@@ -407,7 +407,7 @@ Partial Class FrmPrenote
         Me.TEBatchNumber.Location = New System.Drawing.Point(514, 28)
         Me.TEBatchNumber.Name = "TEBatchNumber"
         Me.TEBatchNumber.Properties.Mask.EditMask = "[0-9]{1,7}"
-        Me.TEBatchNumber.Properties.Mask.MaskType = DevExpress.XtraEditors.Mask.MaskType.Simple
+        Me.TEBatchNumber.Properties.Mask.MaskType = DevExpress.XtraEditors.Mask.MaskType.RegEx
         Me.TEBatchNumber.Properties.MaxLength = 7
         Me.TEBatchNumber.Size = New System.Drawing.Size(78, 20)
         Me.TEBatchNumber.TabIndex = 39

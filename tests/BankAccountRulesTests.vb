@@ -47,7 +47,7 @@ Public Class BankAccountRulesTests
     <Test>
     Public Sub BankFormRefusesABadRoutingNumberAndAShortCompanyId()
         LoadAsSplash()
-        Using answers As New DialogAnswerer("No", "No", "No", "OK"), form As New FrmBankAccountSetup(10, "1010  Operating Checking")
+        Using answers As New DialogAnswerer("No", "No", "No", "OK", "Yes", "OK"), form As New FrmBankAccountSetup(10, "1010  Operating Checking")
             form.Show()
             form.TEBankName.Text = "FIRST NATIONAL"
             form.TEAccountNumber.Text = "987654321"
@@ -72,7 +72,39 @@ Public Class BankAccountRulesTests
             form.BtnSave.PerformClick()
             Assert.That(answers.Messages.Last(), Iz.EqualTo("The account number field contains an invalid character or has been incorrectly entered."))
             Assert.That(form.TEAccountNumber.Text, Iz.Empty, "a half-masked number must be typed again")
+
+            form.TEAccountNumber.Text = "*****4321"
+            form.Close()
+            Assert.That(answers.Messages.Skip(4), Iz.EqualTo({"You have unsaved changed." & Environment.NewLine & Environment.NewLine & "Save changes now?",
+                "The account number field contains an invalid character or has been incorrectly entered."}))
+            Assert.That(form.IsDisposed, Iz.False, "a refused save at closing keeps the form open")
         End Using
+    End Sub
+
+    <Test>
+    Public Sub EmployeeFormTakesADigitRoutingNumberSavesTwiceAndStaysOpenWhenTheSaveAtClosingIsRefused()
+        LoadAsSplash()
+        Using answers As New DialogAnswerer("OK", "OK", "Yes", "OK"), form As New FrmEmployeeAccountSetup(New BatchPrintCheck With {.PersonID = 103, .PayableTo = "Aisha Khan"})
+            form.Show()
+            form.TERoutingNumber.Paste("02100002A")
+            Assert.That(form.TERoutingNumber.Text, Iz.Empty, "a pasted letter is refused")
+
+            form.TERoutingNumber.Text = "021000021"
+            form.TEAccountNumber.Text = "11223344"
+            form.TEBankName.Text = "CHASE BANK"
+            form.TENameOnAccount.Text = "AISHA KHAN"
+            form.BtnSave.PerformClick()
+            form.TEAcountHolderPhone.Text = "5551234567"
+            form.BtnSave.PerformClick()
+            Assert.That(answers.Messages, Iz.EqualTo({"Employee's Direct Deposit Information has been successfully saved.", "Employee's Direct Deposit Information has been successfully saved."}),
+                        "a second save of the masked account number")
+
+            form.TEAccountNumber.Text = "****334"
+            form.Close()
+            Assert.That(answers.Messages.Last(), Iz.EqualTo("The account number field contains an invalid character or has been incorrectly entered."))
+            Assert.That(form.IsDisposed, Iz.False, "a refused save at closing keeps the form open")
+        End Using
+        ReloadSample()
     End Sub
 
 End Class

@@ -3,6 +3,7 @@ Imports System.Drawing
 Imports System.Reflection
 Imports DevExpress.XtraGrid
 Imports PayrollDirectDeposit.Data
+Imports PayrollDirectDeposit.DataAccessLayer
 
 ''' <summary>
 ''' The main form's jobs on the sample school, as a person does them: the paycheck list and its selection,
@@ -142,22 +143,25 @@ Public Class MainFormJobsTests
                                                                      form.RadioGroup1.SelectedIndex = 1
                                                                      form.CkeIsOffsetAccount.Checked = True
                                                                      form.BtnSave.PerformClick()
+                                                                     form.TEBankName.Text = "FIRST NATIONAL BANK"
+                                                                     form.BtnSave.PerformClick()
                                                                      form.BtnExit.PerformClick()
                                                                  End Sub)
             main.LueCheckBook.SelectedIndex = 0
             Assert.That(answers.Messages(0), Does.StartWith("This Bank Account is not configured for direct deposit."))
             Assert.That(answers.Messages(1), Does.StartWith("This box indicates that you want to produce a Balanced Direct Deposit NACHA File."))
-            Assert.That(answers.Messages(2), Iz.EqualTo("Bank Account information has been successfully saved."))
+            Assert.That(answers.Messages.Skip(2), Iz.EqualTo({"Bank Account information has been successfully saved.", "Bank Account information has been successfully saved."}),
+                        "a second save of the masked account number")
             ClickCheck(main, 0)
             Assert.That(main.BtnCreateFile.Enabled, Iz.True, "the checkbook's paycheck can now be selected")
         End Using
 
         LoadAsSplash()
-        Using answers As New DialogAnswerer("OK", "Yes", "OK"), form As New FrmBankAccountSetup(10, "1010  Operating Checking")
+        Using answers As New DialogAnswerer("OK", "Yes", "OK", "OK", "Yes", "OK"), form As New FrmBankAccountSetup(10, "1010  Operating Checking")
             form.Show()
             Assert.That(form.Controls.Cast(Of Control)().Where(Function(c) Not form.ClientRectangle.Contains(c.Bounds)), Iz.Empty, "every field fits on the form")
             Assert.That({form.TEBankName.Text, form.TERoutingNumber.Text, form.TEAccountNumber.Text, form.TECompanyID.Text, form.TENameOnAccount.Text},
-                        Iz.EqualTo({"FIRST NATIONAL", "021000021", "*****4321", "1234567890", "SUNSHINE LEARNING"}))
+                        Iz.EqualTo({"FIRST NATIONAL BANK", "021000021", "*****4321", "1234567890", "SUNSHINE LEARNING"}))
             Assert.That(form.RadioGroup1.SelectedIndex, Iz.EqualTo(1), "savings")
             Assert.That(form.CkeIsOffsetAccount.Checked, Iz.True)
             form.TEComment.Text = "PAYROLL ONLY"
@@ -165,6 +169,15 @@ Public Class MainFormJobsTests
             form.BtnSave.PerformClick()
             Collections.ExtraDataCollections.GetExtrasDataRecords()
             Assert.That(SharedObjects.DirectDepositBankAccounts(10).Comment, Iz.EqualTo("PAYROLL ONLY"), "stored")
+
+            DatabaseHelper.DatabaseConnection = "Data Source=127.0.0.1,1;Initial Catalog=payroll;User ID=sa;Password=sa;Connect Timeout=2"
+            form.BtnDelete.PerformClick()
+            Assert.That(answers.Messages.Last(), Does.StartWith("Unable to delete bank Information."))
+            DatabaseHelper.DatabaseConnection = ConnectionString
+            form.TEComment.Text = "PAYROLL"
+            form.BtnSave.PerformClick()
+            Collections.ExtraDataCollections.GetExtrasDataRecords()
+            Assert.That(SharedObjects.DirectDepositBankAccounts(10).Comment, Iz.EqualTo("PAYROLL"), "a save after a failed delete stores")
             form.BtnDelete.PerformClick()
             Assert.That(answers.Messages.Last(), Iz.EqualTo("Bank Information has been successfully deleted. "))
         End Using

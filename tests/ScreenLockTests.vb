@@ -16,6 +16,7 @@ Public Class ScreenLockTests
     Public Sub LockSplashCoversTheProgramUntilUnlock()
         Using main As New FrmDirectDepositMain(), other As New Form With {.StartPosition = FormStartPosition.Manual, .Location = New Point(300, 200)}
             other.Show()
+            SendMessage(main, 34640)
             Dim splash As Form = Nothing
             Dim lockedAt As Point
             Dim unlock As New Timer With {.Interval = 300}
