@@ -238,6 +238,9 @@ Public Class FrmEmployeeAccountSetup
             Me.Close()
 
         Catch ex As Exception
+            If SharedObjects.EmployeeExtraDataDictionary.ContainsKey(_employeeBatchPrintCheck.PersonID) Then
+                SharedObjects.EmployeeExtraDataDictionary.Item(_employeeBatchPrintCheck.PersonID).Delete = False
+            End If
             XtraMessageBox.Show("Unable to delete Employee's Direct Deposit Information. " & Environment.NewLine & Environment.NewLine & "Error Message: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 

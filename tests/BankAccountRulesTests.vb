@@ -1,4 +1,5 @@
 Imports PayrollDirectDeposit.Data
+Imports PayrollDirectDeposit.DataAccessLayer
 
 ''' <summary>
 ''' The rules the paycheck list and the bank set-ups rest on: when a paycheck row may go by direct deposit,
@@ -82,9 +83,9 @@ Public Class BankAccountRulesTests
     End Sub
 
     <Test>
-    Public Sub EmployeeFormTakesADigitRoutingNumberSavesTwiceAndStaysOpenWhenTheSaveAtClosingIsRefused()
+    Public Sub EmployeeFormTakesDigitsAndKeepsItsSetUpThroughASecondSaveAFailedDeleteAndARefusedClose()
         LoadAsSplash()
-        Using answers As New DialogAnswerer("OK", "OK", "Yes", "OK"), form As New FrmEmployeeAccountSetup(New BatchPrintCheck With {.PersonID = 103, .PayableTo = "Aisha Khan"})
+        Using answers As New DialogAnswerer("OK", "OK", "Yes", "OK", "OK", "Yes", "OK"), form As New FrmEmployeeAccountSetup(New BatchPrintCheck With {.PersonID = 103, .PayableTo = "Aisha Khan"})
             form.Show()
             form.TERoutingNumber.Paste("02100002A")
             Assert.That(form.TERoutingNumber.Text, Iz.Empty, "a pasted letter is refused")
@@ -98,6 +99,15 @@ Public Class BankAccountRulesTests
             form.BtnSave.PerformClick()
             Assert.That(answers.Messages, Iz.EqualTo({"Employee's Direct Deposit Information has been successfully saved.", "Employee's Direct Deposit Information has been successfully saved."}),
                         "a second save of the masked account number")
+
+            DatabaseHelper.DatabaseConnection = "Data Source=127.0.0.1,1;Initial Catalog=payroll;User ID=sa;Password=sa;Connect Timeout=2"
+            form.BtnDelete.PerformClick()
+            Assert.That(answers.Messages.Last(), Does.StartWith("Unable to delete Employee's Direct Deposit Information."))
+            DatabaseHelper.DatabaseConnection = ConnectionString
+            form.TEAcountHolderPhone.Text = "5559876543"
+            form.BtnSave.PerformClick()
+            Collections.ExtraDataCollections.GetExtrasDataRecords()
+            Assert.That(SharedObjects.EmployeeExtraDataDictionary.ContainsKey(103), Iz.True, "a save after a failed delete stores")
 
             form.TEAccountNumber.Text = "****334"
             form.Close()
