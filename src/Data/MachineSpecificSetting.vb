@@ -189,10 +189,10 @@ Public NotInheritable Class MachineSpecificSetting
             ' This is an ordinal, case-sensitive comparison, so changing "true" to "True" counts
             ' as a change.
             If (Not _SettingsDictionay(s).SettingValue.Equals(value)) Then
-                Dim pk As Int32 = _SettingsDictionay(s).PrimaryKey
-                Dim index As Int32 = _SettingsCollection.FindIndexByPrimaryKey(pk)
-                ' The entry found by primary key is edited inside BeginEdit/EndEdit, and the
-                ' dictionary is pointed at that same entry.
+                Dim index As Int32 = _SettingsCollection.IndexOf(_SettingsDictionay(s))
+                ' The dictionary's own entry is found in the collection (unsaved items all have
+                ' primary key 0, so the key cannot tell them apart) and edited inside
+                ' BeginEdit/EndEdit, and the dictionary is pointed at that same entry.
                 _SettingsCollection(index).BeginEdit()
                 _SettingsCollection(index).SettingValue = value.Trim
                 _SettingsCollection(index).EndEdit()
