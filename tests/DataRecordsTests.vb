@@ -21,6 +21,10 @@ Public Class DataRecordsTests
         MachineSpecificSetting.SetSetting("p2station", MachineSpecificSettings.TimeClock_TabletName, "Tablet B", False)
         Assert.That(MachineSpecificSetting.GetSetting("p2station", MachineSpecificSettings.TimeClock_PrinterName, "", False), Iz.EqualTo("Printer A"))
         Assert.That(MachineSpecificSetting.GetSetting("p2station", MachineSpecificSettings.TimeClock_TabletName, "", False), Iz.EqualTo("Tablet B"))
+
+        ' Reading the identifier leaves the explicit one in use, so this machine's own read does not get the station's value.
+        Assert.That(MachineSpecificSetting.UniqueIdentifier, Iz.EqualTo("p2station"))
+        Assert.That(MachineSpecificSetting.GetSetting(MachineSpecificSettings.TimeClock_TabletName, "This machine", False), Iz.EqualTo("This machine"))
     End Sub
 
 End Class

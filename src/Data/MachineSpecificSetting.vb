@@ -41,10 +41,11 @@ Public NotInheritable Class MachineSpecificSetting
     Private Shared _UniqueIdentifier As String = String.Empty
     Public Shared ReadOnly Property UniqueIdentifier() As String
         Get
-            ' The identifier is cleared and detected again on every read, so this returns the
-            ' detected identifier even after an explicit one was passed to GetSetting or
-            ' SetSetting. It leaves that value in the shared field without dropping the cache.
-            _UniqueIdentifier = String.Empty
+            ' Without an explicit identifier it is detected again on every read. One passed to
+            ' GetSetting or SetSetting stays in use, so the cache keeps matching it.
+            If (Not (_IDSet)) Then
+                _UniqueIdentifier = String.Empty
+            End If
             GetIdentifier()
             Return _UniqueIdentifier
         End Get
