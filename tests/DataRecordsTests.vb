@@ -25,6 +25,13 @@ Public Class DataRecordsTests
         ' Reading the identifier leaves the explicit one in use, so this machine's own read does not get the station's value.
         Assert.That(MachineSpecificSetting.UniqueIdentifier, Iz.EqualTo("p2station"))
         Assert.That(MachineSpecificSetting.GetSetting(MachineSpecificSettings.TimeClock_TabletName, "This machine", False), Iz.EqualTo("This machine"))
+
+        ' Resetting the group of a machine whose settings are not loaded deletes its stored rows.
+        MachineSpecificSetting.SetSetting("p2other", MachineSpecificSettings.TimeClock_TabletName, "Old tablet")
+        MachineSpecificSetting.GetSetting("p2station", MachineSpecificSettings.TimeClock_TabletName, "", False)
+        MachineSpecificSetting.ResetSettingsGroupByMachineID("p2other", "TimeClock")
+        MachineSpecificSetting.GetSetting("p2station", MachineSpecificSettings.TimeClock_TabletName, "", False)
+        Assert.That(MachineSpecificSetting.GetSetting("p2other", MachineSpecificSettings.TimeClock_TabletName, "Default", False), Iz.EqualTo("Default"), "the stored row is deleted")
     End Sub
 
 End Class

@@ -234,8 +234,8 @@ Public NotInheritable Class MachineSpecificSetting
     Private Shared Sub ResetSettings(ByVal groupDescription As String)
         CheckLogOn()
         ' Pending changes are saved before the delete so they are not lost when the collection is
-        ' dropped below. _SettingsCollection must already be loaded here.
-        If (_SettingsCollection.IsDirty) Then
+        ' dropped below. A collection not loaded (or just dropped for another machine) has none.
+        If ((Not (_SettingsCollection Is Nothing)) AndAlso _SettingsCollection.IsDirty) Then
             _SettingsCollection.SaveChanges()
         End If
         ' The group becomes a lowercase prefix pattern. "TimeClock" gives "timeclock%", which
@@ -257,7 +257,7 @@ Public NotInheritable Class MachineSpecificSetting
     End Sub
     Private Shared Sub ResetEntireGroup(ByVal groupDescription As String)
         CheckLogOn()
-        If (_SettingsCollection.IsDirty) Then
+        If ((Not (_SettingsCollection Is Nothing)) AndAlso _SettingsCollection.IsDirty) Then
             _SettingsCollection.SaveChanges()
         End If
         ' This uses the same prefix pattern as ResetSettings, but no machine name is passed, so
