@@ -365,7 +365,7 @@ Public NotInheritable Class MachineSpecificSetting
             WriteSetting(MachineSpecificSettings.Zalnevel_LettersFontName, AppSettingsHelper.GetSetting(config, "LettersFontName", "Arial", False), False)
             WriteSetting(MachineSpecificSettings.Zalnevel_DefaultDocsDirectory, AppSettingsHelper.GetSetting(config, "DefaultDocsDirectory", String.Empty, False), False)
             zebraprintersize = AppSettingsHelper.GetSetting(config, "LedgerReceiptZebraPrinterSize", "0", False)
-            If (zebraprintersize <> "0" Or zebraprintersize = "1") Then
+            If (zebraprintersize <> "0" AndAlso zebraprintersize <> "1") Then
                 zebraprintersize = "0"
             End If
             WriteSetting(MachineSpecificSettings.Zalnevel_LedgerReceiptZebraPrinterSize, zebraprintersize, False)
