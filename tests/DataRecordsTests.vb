@@ -14,6 +14,17 @@ Public Class DataRecordsTests
     End Sub
 
     <Test>
+    Public Sub RecordsWithTheSameValuesAreEqual()
+        Dim first As New CheckPrintingSettings, second As New CheckPrintingSettings
+        Assert.That(first.Equals(second), Iz.True, "settings bytes never set")
+        first.LoadByCheckPrintingContext(CheckPrintingContext.PR_Payroll)
+        second.LoadByCheckPrintingContext(CheckPrintingContext.PR_Payroll)
+        Assert.That(first.Equals(second), Iz.True, "loaded from the same row")
+        second.PrintSettings = New Byte() {1}
+        Assert.That(first.Equals(second), Iz.False, "other settings bytes")
+    End Sub
+
+    <Test>
     Public Sub MachineSettingsKeepEachMachineAndKeyApart()
         ' Two unsaved defaults of one machine: changing the second must not change the first.
         MachineSpecificSetting.GetSetting("p2station", MachineSpecificSettings.TimeClock_PrinterName, "Printer A", False)

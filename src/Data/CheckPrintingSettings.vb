@@ -217,8 +217,8 @@ Namespace Data
     ''' <returns></returns>
     ''' <remarks>Use class level equal</remarks>
     Public Overrides Function Equals(obj As Object) As Boolean
-      ' Two instances are equal only when their id and context both match and the PrintSettings
-      ' comparison returns True.
+      ' Two instances are equal only when their id and context both match and their PrintSettings
+      ' hold the same bytes (or both are unset).
       If (obj Is Nothing) Then
         Return False
       End If
@@ -227,7 +227,7 @@ Namespace Data
         ' note this is needed to say Equals, as with a sub-object, the DataObjectBase's = operator will be used and it
         ' simply compares object references.
         Return (Me.PrintSettingsId = rhs.PrintSettingsId AndAlso Me.PrintContext = rhs.PrintContext AndAlso
-             Me.PrintSettings.Equals(rhs.PrintSettings))
+             DatabaseHelper.CompareByteArrays(Me.PrintSettings, rhs.PrintSettings))
       Else
         Throw New InvalidCastException()
       End If
