@@ -25,6 +25,13 @@ Public Class DataRecordsTests
     End Sub
 
     <Test>
+    Public Sub BenefitEarnedReadsFractionalHours()
+        Dim earned As New EmployeeBenefitEarned With {.EmployeeBenefitEarnedId = 1}
+        earned.Load()
+        Assert.That(earned.HoursEarned, Iz.EqualTo(3.08D))
+    End Sub
+
+    <Test>
     Public Sub MachineSettingsKeepEachMachineAndKeyApart()
         ' Two unsaved defaults of one machine: changing the second must not change the first.
         MachineSpecificSetting.GetSetting("p2station", MachineSpecificSettings.TimeClock_PrinterName, "Printer A", False)

@@ -94,7 +94,7 @@ Public NotInheritable Class EmployeeBenefitEarned
         If dt IsNot Nothing AndAlso dt.Rows.Count() = 1 Then
           EmployeeSchoolId = DirectCast(dt.Rows(0)("EmployeeSchoolID"), Integer)
           EarnedDate = DirectCast(dt.Rows(0)("EarnedDate"), Date)
-          HoursEarned = DirectCast(dt.Rows(0)("HoursEarned"), Integer)
+          HoursEarned = DirectCast(dt.Rows(0)("HoursEarned"), Decimal)
           PayCodeId = DirectCast(dt.Rows(0)("PayCodeID"), Integer)
           ' Comment must be non-null in the row: DirectCast of DBNull to String throws, and so
           ' does the setter's null check.
