@@ -22,6 +22,14 @@ Public Class DataRecordsTests
         Assert.That(first.Equals(second), Iz.True, "loaded from the same row")
         second.PrintSettings = New Byte() {1}
         Assert.That(first.Equals(second), Iz.False, "other settings bytes")
+
+        Dim options As New List(Of OptionsSchool) From {New OptionsSchool With {.OptionsSchoolId = 1, .SchoolId = 1, .Value = "Masked"},
+                                                        New OptionsSchool With {.OptionsSchoolId = 2, .SchoolId = 1, .Value = "Full"}}
+        Assert.That(options.IndexOf(New OptionsSchool With {.OptionsSchoolId = 2, .SchoolId = 1, .Value = "Full"}), Iz.EqualTo(1))
+        Assert.That((New OptionsRegion With {.RegionId = 1, .Value = "one year"}).Equals(New OptionsRegion With {.RegionId = 1, .Value = "one year"}), Iz.True)
+        Assert.That((New OptionsDefault With {.OptionsDefaultId = 3}).Equals(New OptionsDefault With {.OptionsDefaultId = 4}), Iz.False)
+        Assert.That(SharedObjects.School.Equals(School.Load(1)), Iz.True)
+        Assert.That(SharedObjects.School.Equals(New School(SharedObjects.School.RegionId)), Iz.False)
     End Sub
 
     <Test>

@@ -218,7 +218,11 @@ Namespace Data
         End Sub
 
         Public Overrides Function [Equals](ByVal obj As Object) As Boolean
-            Throw New NotSupportedException
+            ' The key and every field take part. Nothing or another type is not equal.
+            Dim inst As OptionsDefault = TryCast(obj, OptionsDefault)
+            Return inst IsNot Nothing AndAlso OptionsDefaultId.Equals(inst.OptionsDefaultId) AndAlso
+            Description = inst.Description AndAlso Value = inst.Value AndAlso
+            ToolTip = inst.ToolTip AndAlso Sys.Equals(inst.Sys)
         End Function
 
 #End Region

@@ -5,7 +5,7 @@ Imports PayrollDirectDeposit.Support.Base
 Namespace Data
     ''' <summary>
     ''' Read-only option value for one region. Only InternalRead and the shared value lookup reach
-    ''' the database. The remaining overrides throw NotSupportedException.
+    ''' the database. The remaining overrides, apart from Equals, throw NotSupportedException.
     ''' </summary>
     Public NotInheritable Class OptionsRegion
         Inherits EditableDataType
@@ -160,7 +160,11 @@ Namespace Data
         End Sub
 
         Public Overrides Function [Equals](ByVal obj As Object) As Boolean
-            Throw New NotSupportedException
+            ' The key and every field take part. Nothing or another type is not equal.
+            Dim inst As OptionsRegion = TryCast(obj, OptionsRegion)
+            Return inst IsNot Nothing AndAlso OptionsRegionId.Equals(inst.OptionsRegionId) AndAlso
+            OptionsDefaultId.Equals(inst.OptionsDefaultId) AndAlso RegionId.Equals(inst.RegionId) AndAlso
+            Value = inst.Value AndAlso Sys.Equals(inst.Sys)
         End Function
 
 #End Region

@@ -5,8 +5,8 @@ Imports PayrollDirectDeposit.Support.Base
 Namespace Data
     ''' <summary>
     ''' Read-only option value for one school. Reads go through InternalRead or the shared lookups,
-    ''' and the one write goes through Load_BackDoorInsertUpdate. The other overrides throw
-    ''' NotSupportedException.
+    ''' and the one write goes through Load_BackDoorInsertUpdate. The other overrides, apart
+    ''' from Equals, throw NotSupportedException.
     ''' </summary>
     Public NotInheritable Class OptionsSchool
         Inherits EditableDataType
@@ -178,7 +178,11 @@ Namespace Data
         End Sub
 
         Public Overrides Function [Equals](ByVal obj As Object) As Boolean
-            Throw New NotSupportedException
+            ' The key and every field take part. Nothing or another type is not equal.
+            Dim inst As OptionsSchool = TryCast(obj, OptionsSchool)
+            Return inst IsNot Nothing AndAlso OptionsSchoolId.Equals(inst.OptionsSchoolId) AndAlso
+            OptionsDefaultId.Equals(inst.OptionsDefaultId) AndAlso SchoolId.Equals(inst.SchoolId) AndAlso
+            Value = inst.Value AndAlso Sys.Equals(inst.Sys)
         End Function
 
 #End Region

@@ -752,8 +752,19 @@ Namespace Data
       Throw New NotSupportedException()
     End Sub
 
+    ''' <summary>
+    ''' A School with the same key and the same stored values is treated as equal. Nothing or
+    ''' another type is not equal.
+    ''' </summary>
     Public Overrides Function Equals(obj As Object) As Boolean
-      Throw New NotSupportedException()
+      Dim rhs As School = TryCast(obj, School)
+      Return (rhs IsNot Nothing AndAlso Me.SchoolId = rhs.SchoolId AndAlso Me.RegionId = rhs.RegionId AndAlso
+          Me.Code = rhs.Code AndAlso Me.Director = rhs.Director AndAlso Me.EmailAddress = rhs.EmailAddress AndAlso
+          Me.SchoolName = rhs.SchoolName AndAlso Me.Address1 = rhs.Address1 AndAlso Me.Address2 = rhs.Address2 AndAlso
+          Me.City = rhs.City AndAlso Me.Region = rhs.Region AndAlso Me.PostalCode = rhs.PostalCode AndAlso
+          Me.AreaCode1 = rhs.AreaCode1 AndAlso Me.PhoneNumber1 = rhs.PhoneNumber1 AndAlso Me.AreaCode2 = rhs.AreaCode2 AndAlso
+          Me.PhoneNumber2 = rhs.PhoneNumber2 AndAlso Me.AreaCodeFax = rhs.AreaCodeFax AndAlso Me.FaxNumber = rhs.FaxNumber AndAlso
+          Me.SortOrder = rhs.SortOrder AndAlso Me.MTMealIDs = rhs.MTMealIDs AndAlso Me.MTMealAbbs = rhs.MTMealAbbs)
     End Function
 #End Region
   End Class
