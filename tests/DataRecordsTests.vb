@@ -33,6 +33,14 @@ Public Class DataRecordsTests
     End Sub
 
     <Test>
+    Public Sub EmployeeThatIsNotFoundReadsAsUnknown()
+        Dim missing As Employee = Employee.Load(999)
+        Assert.That(missing.Gender, Iz.EqualTo("Unknown"))
+        Assert.That(missing.Initials, Iz.EqualTo(" "))
+        Assert.That(New Person().Initials, Iz.EqualTo(" "))
+    End Sub
+
+    <Test>
     Public Sub BenefitEarnedReadsFractionalHours()
         Dim earned As New EmployeeBenefitEarned With {.EmployeeBenefitEarnedId = 1}
         earned.Load()

@@ -20,7 +20,7 @@ Public NotInheritable Class Employee
   ''' #1/1/1900# is the default and means no date is known. DOB tests for exactly this value.
   ''' </summary>
   Friend _dOB As Date = #1/1/1900#
-  Friend _gender As String
+  Friend _gender As String = "U"
   Friend _email As String = String.Empty
   Friend _photoData As Byte()
   Friend _primaryWorkAreaId As Integer
@@ -116,8 +116,8 @@ Public NotInheritable Class Employee
     Get
       Dim genderLabel As String
 
-      ' _gender is set only by Load, so on an instance Load did not fill it is Nothing and ToUpper
-      ' throws. Codes match in either case, and any other code is shown as stored.
+      ' _gender is set only by Load, so an instance Load did not fill keeps "U" and shows
+      ' "Unknown". Codes match in either case, and any other code is shown as stored.
       Select Case _gender.ToUpper
         Case "M"
           genderLabel = "Male"
@@ -184,11 +184,11 @@ Public NotInheritable Class Employee
   Public ReadOnly Property Initials() As String
     Get
       If String.IsNullOrEmpty(_middleInit) Then
-        ' First and last name must be non-empty, because Substring(0, 1) throws on an empty
-        ' string.
-        Return _firstName.Substring(0, 1) & " " & _lastName.Substring(0, 1)
+        ' Left gives an empty initial for an empty name, as on the instance Load returns when no
+        ' row is found.
+        Return Left(_firstName, 1) & " " & Left(_lastName, 1)
       Else
-        Return _firstName.Substring(0, 1) & " " & _middleInit & " " & _lastName.Substring(0, 1)
+        Return Left(_firstName, 1) & " " & _middleInit & " " & Left(_lastName, 1)
       End If
     End Get
   End Property

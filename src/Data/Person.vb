@@ -301,11 +301,11 @@ Namespace Data
         Public ReadOnly Property Initials() As String
             Get
                 If String.IsNullOrEmpty(_middleInit) = True Then
-                    ' Needs non-empty first and last names; Substring(0, 1) throws
-                    ' ArgumentOutOfRangeException on an empty string.
-                    Return _firstName.Substring(0, 1) & " " & _lastName.Substring(0, 1)
+                    ' Left gives an empty initial for an empty name, as on the instance Load
+                    ' returns when no row matches.
+                    Return Left(_firstName, 1) & " " & Left(_lastName, 1)
                 Else
-                    Return _firstName.Substring(0, 1) & " " & _middleInit & " " & _lastName.Substring(0, 1)
+                    Return Left(_firstName, 1) & " " & _middleInit & " " & Left(_lastName, 1)
                 End If
             End Get
         End Property
