@@ -14,6 +14,16 @@ Public Class DataRecordsTests
     End Sub
 
     <Test>
+    Public Sub EqualsAnswersFalseForAnotherType()
+        Dim records As Object() = {New CheckPrintingSettings, New EmployeeBenefitEarned, New EmployeeSchool, New MachineSpecificSetting,
+            New MiscExpenses, New OptionsDefault, New OptionsRegion, New OptionsSchool, New PayCheckGrossPay, New PayCheckSummary,
+            New PayCheckWithholding, New PayCode, New PayrollAdvance, New Person, New School, New WorkArea, New ZalneVelUser}
+        For Each record As Object In records
+            Assert.That(record.Equals("another type"), Iz.False, record.GetType().Name)
+        Next
+    End Sub
+
+    <Test>
     Public Sub RecordsWithTheSameValuesAreEqual()
         Dim first As New CheckPrintingSettings, second As New CheckPrintingSettings
         Assert.That(first.Equals(second), Iz.True, "settings bytes never set")

@@ -229,7 +229,7 @@ Namespace Data
         Return (Me.PrintSettingsId = rhs.PrintSettingsId AndAlso Me.PrintContext = rhs.PrintContext AndAlso
              DatabaseHelper.CompareByteArrays(Me.PrintSettings, rhs.PrintSettings))
       Else
-        Throw New InvalidCastException()
+        Return False
       End If
     End Function
 #End Region

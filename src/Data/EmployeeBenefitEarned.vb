@@ -118,9 +118,8 @@ Public NotInheritable Class EmployeeBenefitEarned
     If obj Is Nothing Then Return False
     Dim toCompare As EmployeeBenefitEarned = TryCast(obj, EmployeeBenefitEarned)
 
-    ' An object of another type throws InvalidCastException instead of returning False. All six
-    ' values are compared, not the key alone.
-    If toCompare Is Nothing Then Throw New InvalidCastException
+    ' An object of another type is not equal. All six values are compared, not the key alone.
+    If toCompare Is Nothing Then Return False
 
     Return EmployeeBenefitEarnedId = toCompare.EmployeeBenefitEarnedId AndAlso
           EmployeeSchoolId = toCompare.EmployeeSchoolId AndAlso

@@ -97,9 +97,8 @@ Public NotInheritable Class EmployeeSchool
 
     Dim toCompare As EmployeeSchool = TryCast(obj, EmployeeSchool)
 
-    ' An object of another type throws InvalidCastException instead of returning False. Equality
-    ' needs all six values to match.
-    If toCompare Is Nothing Then Throw New InvalidCastException
+    ' An object of another type is not equal. Equality needs all six values to match.
+    If toCompare Is Nothing Then Return False
 
     Return EmployeeSchoolId = toCompare.EmployeeSchoolId AndAlso
       SchoolId = toCompare.SchoolId AndAlso

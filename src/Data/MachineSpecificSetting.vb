@@ -648,8 +648,7 @@ Public NotInheritable Class MachineSpecificSetting
             Return False
         End If
         ' All four fields are compared, including the value, so the same setting with an edited
-        ' value is not equal. Any other type throws InvalidCastException instead of returning
-        ' False.
+        ' value is not equal. Any other type is not equal.
         If (TypeOf obj Is MachineSpecificSetting) Then
             Dim ms As MachineSpecificSetting = DirectCast(obj, MachineSpecificSetting)
             Return ((Me.MachineSettingId = ms.MachineSettingId) _
@@ -657,7 +656,7 @@ Public NotInheritable Class MachineSpecificSetting
                 AndAlso (Me.SettingKey = ms.SettingKey) _
                 AndAlso (Me.SettingValue = ms.SettingValue))
         Else
-            Throw New InvalidCastException
+            Return False
         End If
     End Function
 

@@ -126,7 +126,7 @@ Namespace Data
         Public Overrides Function [Equals](obj As Object) As Boolean
             If obj Is Nothing Then Return False
             If Not TypeOf obj Is MiscExpenses Then
-                Throw New InvalidCastException()
+                Return False
             Else
                 Dim inst As MiscExpenses = DirectCast(obj, MiscExpenses)
 

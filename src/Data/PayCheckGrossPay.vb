@@ -204,7 +204,7 @@ Namespace Data
         Public Overrides Function [Equals](ByVal obj As Object) As Boolean
             If obj Is Nothing Then Return False
             If Not TypeOf obj Is PayCheckGrossPay Then
-                Throw New InvalidCastException()
+                Return False
             Else
                 Dim inst As PayCheckGrossPay = DirectCast(obj, PayCheckGrossPay)
 

@@ -551,9 +551,8 @@ Namespace Data
 
          Else
 
-            ' A non-null object of any other type throws InvalidCastException rather than
-            ' comparing unequal.
-            Throw New InvalidCastException
+            ' A non-null object of any other type compares unequal.
+            Return False
 
          End If
 

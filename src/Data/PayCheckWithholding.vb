@@ -299,8 +299,8 @@ Namespace Data
 
          Else
 
-            ' Any non-null object of another type throws InvalidCastException.
-            Throw New InvalidCastException
+            ' Any non-null object of another type is not equal.
+            Return False
 
          End If
 

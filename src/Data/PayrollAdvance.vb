@@ -182,9 +182,8 @@ Namespace Data
 
          Else
 
-            ' A non-null object of another type throws InvalidCastException rather than returning
-            ' False.
-            Throw New InvalidCastException
+            ' A non-null object of another type is not equal.
+            Return False
 
          End If
 

@@ -569,9 +569,9 @@ Namespace Data
                 Return False
             End If
 
-            ' Comparing with an object of another type throws instead of returning False.
+            ' An object of another type is not equal.
             If Not TypeOf obj Is Person Then
-                Throw New InvalidCastException
+                Return False
             End If
 
             Dim comp As Person = CType(obj, Person)

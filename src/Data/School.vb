@@ -1081,7 +1081,7 @@ Namespace Data
             Me.WorkAreaName = rhs.WorkAreaName AndAlso Me.DepartmentId = rhs.DepartmentId AndAlso
             Me.IsActive = rhs.IsActive AndAlso Me.SortOrder = rhs.SortOrder)
       End If
-      Throw New InvalidCastException()
+      Return False
     End Function
 #End Region
   End Class

@@ -314,9 +314,9 @@ Namespace Data
                 Return False
             End If
 
-            ' Comparing with an object of another type throws instead of returning False.
+            ' An object of another type is not equal.
             If TypeOf obj Is ZalneVelUser = False Then
-                Throw New InvalidCastException
+                Return False
             End If
 
             Dim comp As ZalneVelUser = CType(obj, ZalneVelUser)
