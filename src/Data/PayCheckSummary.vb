@@ -400,7 +400,6 @@ Namespace Data
             Return _voidZalnevelUserID
          End Get
          Set(ByVal value As Integer)
-            _voidZalnevelUserID = value
             If Not value.Equals(_voidZalnevelUserID) Then
                _voidZalnevelUserID = value
                NotifyPropertyChanged("VoidZalnevelUserID")

@@ -152,7 +152,6 @@ Namespace Data
             Return _sortOrder
          End Get
          Set(ByVal value As Integer)
-            _sortOrder = value
             If Not value.Equals(_sortOrder) Then
                _sortOrder = value
                NotifyPropertyChanged("SortOrder")
@@ -231,11 +230,10 @@ Namespace Data
 
                   'kludge to account for the 408 issue
                   If _description.Trim.EndsWith("-") Then
-                     ' The test looks at the trimmed text, but TrimEnd works on the stored text
-                     ' and strips every trailing dash. For example, "State Tax--" becomes "State
-                     ' Tax", while "State Tax - " stays unchanged because its last character is a
-                     ' space.
-                     _description = _description.TrimEnd("-"c)
+                     ' The text is trimmed before TrimEnd strips every trailing dash, as the test
+                     ' does. For example, "State Tax--" becomes "State Tax", and "State Tax - "
+                     ' becomes "State Tax ".
+                     _description = _description.Trim.TrimEnd("-"c)
                   End If
 
                   _groupName = CType(table.Rows(0)("GroupName"), String)
