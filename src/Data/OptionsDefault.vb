@@ -52,7 +52,7 @@ Namespace Data
                 value = value.Trim()
                 ' Nothing is rejected and surrounding spaces are dropped before the compare, so
                 ' padding alone never raises a change notification.
-                If Not value.Equals(_description) Then _description = value : NotifyPropertyChanged("[Description]")
+                If Not value.Equals(_description) Then _description = value : NotifyPropertyChanged("Description")
             End Set
         End Property
 

@@ -17,7 +17,7 @@ Namespace Data
         End Sub
 
         Public Sub New(ByVal isNewPerson As Boolean)
-            If isNewPerson = True Then
+            If isNewPerson = False Then
                 SetNewFlag(False)
             End If
         End Sub

@@ -117,6 +117,11 @@ Namespace Data
     Private _regionName As String = String.Empty
 
     ''' <summary>
+    ''' What the next read sends as @SchoolOnlyLogo; Load(schoolOnlyLogo) sets it.
+    ''' </summary>
+    Private _schoolOnlyLogo As Boolean = True
+
+    ''' <summary>
     ''' create default School.
     ''' </summary>
     Public Sub New()
@@ -660,6 +665,7 @@ Namespace Data
     ''' <remarks></remarks>
     Public Overloads Sub Load(schoolOnlyLogo As Boolean)
       ' This reads directly from InternalRead using the current SchoolId.
+      _schoolOnlyLogo = schoolOnlyLogo
       InternalRead()
     End Sub
 
@@ -693,8 +699,8 @@ Namespace Data
 
         dal.Query = "G_Schools_Read"
         dal.AddParameter("@SchoolID", SchoolId)
-        ' @SchoolOnlyLogo is always sent as True by this read.
-        dal.AddParameter("@SchoolOnlyLogo", True)
+        ' @SchoolOnlyLogo is True unless Load(False) asked otherwise.
+        dal.AddParameter("@SchoolOnlyLogo", _schoolOnlyLogo)
 
         Using table As DataTable = dal.ExecuteDataTable()
           ' A result is applied only when it has exactly one row. With no rows, or with more than
@@ -969,7 +975,7 @@ Namespace Data
           ' set value
           _isActive = value
           ' notify property changed
-          NotifyPropertyChanged("isActive")
+          NotifyPropertyChanged("IsActive")
         End If
       End Set
     End Property
