@@ -94,7 +94,7 @@ Public NotInheritable Class EmployeeBenefitEarned
         If dt IsNot Nothing AndAlso dt.Rows.Count() = 1 Then
           EmployeeSchoolId = DirectCast(dt.Rows(0)("EmployeeSchoolID"), Integer)
           EarnedDate = DirectCast(dt.Rows(0)("EarnedDate"), Date)
-          HoursEarned = DirectCast(dt.Rows(0)("HoursEarned"), Integer)
+          HoursEarned = DirectCast(dt.Rows(0)("HoursEarned"), Decimal)
           PayCodeId = DirectCast(dt.Rows(0)("PayCodeID"), Integer)
           ' Comment must be non-null in the row: DirectCast of DBNull to String throws, and so
           ' does the setter's null check.
@@ -118,9 +118,8 @@ Public NotInheritable Class EmployeeBenefitEarned
     If obj Is Nothing Then Return False
     Dim toCompare As EmployeeBenefitEarned = TryCast(obj, EmployeeBenefitEarned)
 
-    ' An object of another type throws InvalidCastException instead of returning False. All six
-    ' values are compared, not the key alone.
-    If toCompare Is Nothing Then Throw New InvalidCastException
+    ' An object of another type is not equal. All six values are compared, not the key alone.
+    If toCompare Is Nothing Then Return False
 
     Return EmployeeBenefitEarnedId = toCompare.EmployeeBenefitEarnedId AndAlso
           EmployeeSchoolId = toCompare.EmployeeSchoolId AndAlso

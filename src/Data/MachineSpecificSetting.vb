@@ -41,10 +41,11 @@ Public NotInheritable Class MachineSpecificSetting
     Private Shared _UniqueIdentifier As String = String.Empty
     Public Shared ReadOnly Property UniqueIdentifier() As String
         Get
-            ' The identifier is cleared and detected again on every read, so this returns the
-            ' detected identifier even after an explicit one was passed to GetSetting or
-            ' SetSetting. It leaves that value in the shared field without dropping the cache.
-            _UniqueIdentifier = String.Empty
+            ' Without an explicit identifier it is detected again on every read. One passed to
+            ' GetSetting or SetSetting stays in use, so the cache keeps matching it.
+            If (Not (_IDSet)) Then
+                _UniqueIdentifier = String.Empty
+            End If
             GetIdentifier()
             Return _UniqueIdentifier
         End Get
@@ -189,10 +190,10 @@ Public NotInheritable Class MachineSpecificSetting
             ' This is an ordinal, case-sensitive comparison, so changing "true" to "True" counts
             ' as a change.
             If (Not _SettingsDictionay(s).SettingValue.Equals(value)) Then
-                Dim pk As Int32 = _SettingsDictionay(s).PrimaryKey
-                Dim index As Int32 = _SettingsCollection.FindIndexByPrimaryKey(pk)
-                ' The entry found by primary key is edited inside BeginEdit/EndEdit, and the
-                ' dictionary is pointed at that same entry.
+                Dim index As Int32 = _SettingsCollection.IndexOf(_SettingsDictionay(s))
+                ' The dictionary's own entry is found in the collection (unsaved items all have
+                ' primary key 0, so the key cannot tell them apart) and edited inside
+                ' BeginEdit/EndEdit, and the dictionary is pointed at that same entry.
                 _SettingsCollection(index).BeginEdit()
                 _SettingsCollection(index).SettingValue = value.Trim
                 _SettingsCollection(index).EndEdit()
@@ -233,8 +234,8 @@ Public NotInheritable Class MachineSpecificSetting
     Private Shared Sub ResetSettings(ByVal groupDescription As String)
         CheckLogOn()
         ' Pending changes are saved before the delete so they are not lost when the collection is
-        ' dropped below. _SettingsCollection must already be loaded here.
-        If (_SettingsCollection.IsDirty) Then
+        ' dropped below. A collection not loaded (or just dropped for another machine) has none.
+        If ((Not (_SettingsCollection Is Nothing)) AndAlso _SettingsCollection.IsDirty) Then
             _SettingsCollection.SaveChanges()
         End If
         ' The group becomes a lowercase prefix pattern. "TimeClock" gives "timeclock%", which
@@ -256,7 +257,7 @@ Public NotInheritable Class MachineSpecificSetting
     End Sub
     Private Shared Sub ResetEntireGroup(ByVal groupDescription As String)
         CheckLogOn()
-        If (_SettingsCollection.IsDirty) Then
+        If ((Not (_SettingsCollection Is Nothing)) AndAlso _SettingsCollection.IsDirty) Then
             _SettingsCollection.SaveChanges()
         End If
         ' This uses the same prefix pattern as ResetSettings, but no machine name is passed, so
@@ -364,7 +365,7 @@ Public NotInheritable Class MachineSpecificSetting
             WriteSetting(MachineSpecificSettings.Zalnevel_LettersFontName, AppSettingsHelper.GetSetting(config, "LettersFontName", "Arial", False), False)
             WriteSetting(MachineSpecificSettings.Zalnevel_DefaultDocsDirectory, AppSettingsHelper.GetSetting(config, "DefaultDocsDirectory", String.Empty, False), False)
             zebraprintersize = AppSettingsHelper.GetSetting(config, "LedgerReceiptZebraPrinterSize", "0", False)
-            If (zebraprintersize <> "0" Or zebraprintersize = "1") Then
+            If (zebraprintersize <> "0" AndAlso zebraprintersize <> "1") Then
                 zebraprintersize = "0"
             End If
             WriteSetting(MachineSpecificSettings.Zalnevel_LedgerReceiptZebraPrinterSize, zebraprintersize, False)
@@ -647,8 +648,7 @@ Public NotInheritable Class MachineSpecificSetting
             Return False
         End If
         ' All four fields are compared, including the value, so the same setting with an edited
-        ' value is not equal. Any other type throws InvalidCastException instead of returning
-        ' False.
+        ' value is not equal. Any other type is not equal.
         If (TypeOf obj Is MachineSpecificSetting) Then
             Dim ms As MachineSpecificSetting = DirectCast(obj, MachineSpecificSetting)
             Return ((Me.MachineSettingId = ms.MachineSettingId) _
@@ -656,7 +656,7 @@ Public NotInheritable Class MachineSpecificSetting
                 AndAlso (Me.SettingKey = ms.SettingKey) _
                 AndAlso (Me.SettingValue = ms.SettingValue))
         Else
-            Throw New InvalidCastException
+            Return False
         End If
     End Function
 

@@ -52,7 +52,7 @@ Namespace Data
                 value = value.Trim()
                 ' Nothing is rejected and surrounding spaces are dropped before the compare, so
                 ' padding alone never raises a change notification.
-                If Not value.Equals(_description) Then _description = value : NotifyPropertyChanged("[Description]")
+                If Not value.Equals(_description) Then _description = value : NotifyPropertyChanged("Description")
             End Set
         End Property
 
@@ -218,7 +218,11 @@ Namespace Data
         End Sub
 
         Public Overrides Function [Equals](ByVal obj As Object) As Boolean
-            Throw New NotSupportedException
+            ' The key and every field take part. Nothing or another type is not equal.
+            Dim inst As OptionsDefault = TryCast(obj, OptionsDefault)
+            Return inst IsNot Nothing AndAlso OptionsDefaultId.Equals(inst.OptionsDefaultId) AndAlso
+            Description = inst.Description AndAlso Value = inst.Value AndAlso
+            ToolTip = inst.ToolTip AndAlso Sys.Equals(inst.Sys)
         End Function
 
 #End Region

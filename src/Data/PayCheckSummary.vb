@@ -400,7 +400,6 @@ Namespace Data
             Return _voidZalnevelUserID
          End Get
          Set(ByVal value As Integer)
-            _voidZalnevelUserID = value
             If Not value.Equals(_voidZalnevelUserID) Then
                _voidZalnevelUserID = value
                NotifyPropertyChanged("VoidZalnevelUserID")
@@ -551,9 +550,8 @@ Namespace Data
 
          Else
 
-            ' A non-null object of any other type throws InvalidCastException rather than
-            ' comparing unequal.
-            Throw New InvalidCastException
+            ' A non-null object of any other type compares unequal.
+            Return False
 
          End If
 

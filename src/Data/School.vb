@@ -117,6 +117,11 @@ Namespace Data
     Private _regionName As String = String.Empty
 
     ''' <summary>
+    ''' What the next read sends as @SchoolOnlyLogo; Load(schoolOnlyLogo) sets it.
+    ''' </summary>
+    Private _schoolOnlyLogo As Boolean = True
+
+    ''' <summary>
     ''' create default School.
     ''' </summary>
     Public Sub New()
@@ -660,6 +665,7 @@ Namespace Data
     ''' <remarks></remarks>
     Public Overloads Sub Load(schoolOnlyLogo As Boolean)
       ' This reads directly from InternalRead using the current SchoolId.
+      _schoolOnlyLogo = schoolOnlyLogo
       InternalRead()
     End Sub
 
@@ -693,8 +699,8 @@ Namespace Data
 
         dal.Query = "G_Schools_Read"
         dal.AddParameter("@SchoolID", SchoolId)
-        ' @SchoolOnlyLogo is always sent as True by this read.
-        dal.AddParameter("@SchoolOnlyLogo", True)
+        ' @SchoolOnlyLogo is True unless Load(False) asked otherwise.
+        dal.AddParameter("@SchoolOnlyLogo", _schoolOnlyLogo)
 
         Using table As DataTable = dal.ExecuteDataTable()
           ' A result is applied only when it has exactly one row. With no rows, or with more than
@@ -752,8 +758,19 @@ Namespace Data
       Throw New NotSupportedException()
     End Sub
 
+    ''' <summary>
+    ''' A School with the same key and the same stored values is treated as equal. Nothing or
+    ''' another type is not equal.
+    ''' </summary>
     Public Overrides Function Equals(obj As Object) As Boolean
-      Throw New NotSupportedException()
+      Dim rhs As School = TryCast(obj, School)
+      Return (rhs IsNot Nothing AndAlso Me.SchoolId = rhs.SchoolId AndAlso Me.RegionId = rhs.RegionId AndAlso
+          Me.Code = rhs.Code AndAlso Me.Director = rhs.Director AndAlso Me.EmailAddress = rhs.EmailAddress AndAlso
+          Me.SchoolName = rhs.SchoolName AndAlso Me.Address1 = rhs.Address1 AndAlso Me.Address2 = rhs.Address2 AndAlso
+          Me.City = rhs.City AndAlso Me.Region = rhs.Region AndAlso Me.PostalCode = rhs.PostalCode AndAlso
+          Me.AreaCode1 = rhs.AreaCode1 AndAlso Me.PhoneNumber1 = rhs.PhoneNumber1 AndAlso Me.AreaCode2 = rhs.AreaCode2 AndAlso
+          Me.PhoneNumber2 = rhs.PhoneNumber2 AndAlso Me.AreaCodeFax = rhs.AreaCodeFax AndAlso Me.FaxNumber = rhs.FaxNumber AndAlso
+          Me.SortOrder = rhs.SortOrder AndAlso Me.MTMealIDs = rhs.MTMealIDs AndAlso Me.MTMealAbbs = rhs.MTMealAbbs)
     End Function
 #End Region
   End Class
@@ -958,7 +975,7 @@ Namespace Data
           ' set value
           _isActive = value
           ' notify property changed
-          NotifyPropertyChanged("isActive")
+          NotifyPropertyChanged("IsActive")
         End If
       End Set
     End Property
@@ -1070,7 +1087,7 @@ Namespace Data
             Me.WorkAreaName = rhs.WorkAreaName AndAlso Me.DepartmentId = rhs.DepartmentId AndAlso
             Me.IsActive = rhs.IsActive AndAlso Me.SortOrder = rhs.SortOrder)
       End If
-      Throw New InvalidCastException()
+      Return False
     End Function
 #End Region
   End Class
