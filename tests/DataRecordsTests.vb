@@ -17,7 +17,7 @@ Public Class DataRecordsTests
     Public Sub EqualsAnswersFalseForAnotherType()
         Dim records As Object() = {New CheckPrintingSettings, New EmployeeBenefitEarned, New EmployeeSchool, New MachineSpecificSetting,
             New MiscExpenses, New OptionsDefault, New OptionsRegion, New OptionsSchool, New PayCheckGrossPay, New PayCheckSummary,
-            New PayCheckWithholding, New PayCode, New PayrollAdvance, New Person, New School, New WorkArea, New ZalneVelUser}
+            New PayCheckWithholding, New PayCode, New PayrollAdvance, New Person, New PersonConfidential, New School, New WorkArea, New ZalneVelUser}
         For Each record As Object In records
             Assert.That(record.Equals("another type"), Iz.False, record.GetType().Name)
         Next
