@@ -187,15 +187,20 @@ Namespace Support.Base.Generics
 
       If _sorted Then
         ' Rebuilds the list in its order from before the first sort or filter, then sends one
-        ' reset so grids reload.
-        Clear()
+        ' reset so grids reload. While a filter is applied, only its rows come back and the
+        ' snapshot stays for RemoveFilter.
+        If _filtered Then
+          UpdateFilter()
+        Else
+          Clear()
 
-        Dim item As T
-        For Each item In _originalCollection 'Revert back to the original list
-          Add(item)
-        Next
+          Dim item As T
+          For Each item In _originalCollection 'Revert back to the original list
+            Add(item)
+          Next
 
-        _originalCollection.Clear()
+          _originalCollection.Clear()
+        End If
         _sortProperty = Nothing
         _sorted = False
         AllowNew = True
