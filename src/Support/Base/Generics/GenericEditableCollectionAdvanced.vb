@@ -235,8 +235,9 @@ Namespace Support.Base.Generics
           RemoveFilter()
         Else
           _filterString = value.Trim
-          _filtered = True
+          ' Flagged only once the filter applied, so a refused filter leaves nothing to undo.
           UpdateFilter()
+          _filtered = True
         End If
       End Set
     End Property
