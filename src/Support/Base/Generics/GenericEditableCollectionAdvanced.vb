@@ -326,9 +326,10 @@ Namespace Support.Base.Generics
       ' leading and trailing wildcards.
       If filterComparisonType = FilterComparisonType.Like Then filterValue = filterValue.Trim("%"c)
 
-      ' The name must match a property of T. Each item's value for it must be non-null for
-      ' ToString to succeed.
+      ' The name must match a property of T, or the filter is refused before the list changes. A
+      ' null value reads as empty text.
       Dim filterPropertyDescriptor As PropertyDescriptor = System.ComponentModel.TypeDescriptor.GetProperties(GetType(T))(filterPropertyName)
+      If filterPropertyDescriptor Is Nothing Then Throw New NotSupportedException("Unable to find filter property")
 
       ' The snapshot is taken only once, so a new filter is applied to the full original list, not
       ' the current filtered rows.
@@ -344,7 +345,7 @@ Namespace Support.Base.Generics
       For Each item As T In workingCollection
 
         Dim isMatch As Boolean = False
-        Dim value As String = filterPropertyDescriptor.GetValue(item).ToString().ToLowerInvariant
+        Dim value As String = Convert.ToString(filterPropertyDescriptor.GetValue(item)).ToLowerInvariant
 
         Select Case filterComparisonType
           Case FilterComparisonType.Equality
