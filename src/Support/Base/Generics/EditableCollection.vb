@@ -81,6 +81,8 @@ Namespace Support.Base.Generics
 
             ' Once the changes are undone nothing is pending, so the flag is cleared directly.
             SetDirty(False)
+            ' Items was changed directly, bypassing RemoveItem, so one reset makes bound grids reload.
+            OnListChanged(resetEvent)
         End Sub
 #End Region
 

@@ -29,7 +29,7 @@ Namespace Support.Base.Generics
     ''' Snapshot of the items before the first sort or filter. An empty snapshot means no view is
     ''' applied; sorting and filtering share this one snapshot.
     ''' </summary>
-    Private _originalCollection As List(Of T) = New List(Of T)
+    Protected _originalCollection As List(Of T) = New List(Of T)
     Private _sortDescriptions As ListSortDescriptionCollection = New ListSortDescriptionCollection
     Private _filterString As String = Nothing
 
@@ -475,7 +475,8 @@ Namespace Support.Base.Generics
     ''' <remarks></remarks>
     Public NotOverridable Overrides Sub CancelChanges()
 
-      Dim changes As List(Of T) = GetChanges()
+      ' While a sort or filter is applied the snapshot holds every item, hidden ones included.
+      Dim changes As List(Of T) = If(_originalCollection.Count = 0, GetChanges(), _originalCollection.FindAll(Function(item) item.IsNew OrElse item.IsDirty))
 
       SyncLock changes
         For Each item As T In changes
@@ -483,9 +484,10 @@ Namespace Support.Base.Generics
           ' affect this list's dirty state.
           If item.IsNew Then
             RemoveHandler item.DirtyChanged, AddressOf HandleItemDirtyChanged
-            ' Removing from Items directly bypasses RemoveItem, so no ListChanged event is raised
-            ' for it.
-            Items.RemoveAt(Items.IndexOf(item))
+            ' Removed from the snapshot too, so undoing a sort or filter does not bring it back. A
+            ' hidden item is not in Items, so Remove leaves Items as it is.
+            _originalCollection.Remove(item)
+            Items.Remove(item)
           Else
             item.RevertToLoadedData()
           End If
@@ -493,6 +495,8 @@ Namespace Support.Base.Generics
       End SyncLock
 
       SetDirty(False)
+      ' Items was changed directly, bypassing RemoveItem, so one reset makes bound grids reload.
+      OnListChanged(resetEvent)
 
     End Sub
 
