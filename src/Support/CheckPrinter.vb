@@ -47,8 +47,9 @@ Namespace Support
                 Throw New ArgumentNullException("designerSettings")
             End If
             ' The layout is held in shared state because the PrintPage handler reads it, not the
-            ' caller.
+            ' caller. The empty list gives the page no paycheck, not the last one printed.
             _CheckPrintDesignerSettings = designerSettings
+            _PayCheckSummaryIds = New List(Of Integer)
             GetGlobalSettings()
             StartPrint()
 
