@@ -58,4 +58,25 @@ Public Class SupportTests
         Assert.That(list.IsDirty, Iz.False)
     End Sub
 
+    <Test>
+    Public Sub SamplePrintNeedsNoPaycheckAndAddsTheUserOffsetOnce()
+        LoadAsSplash()
+        Dim field As Func(Of Type, String, FieldInfo) = Function(owner, name) owner.GetField(name, BindingFlags.NonPublic Or BindingFlags.Static)
+        ' As in a process that has printed no paycheck yet.
+        field(GetType(CheckPrinter), "_PayCheckSummaryIds").SetValue(Nothing, Nothing)
+        ' The station's offset setting as the check printer reads it (the stand-in has no procedure to update a saved one).
+        MachineSpecificSetting.GetSetting(MachineSpecificSettings.Zalnevel_CheckPrinterOffsetX, "0", False)
+        Dim offset As MachineSpecificSetting = CType(field(GetType(MachineSpecificSetting), "_SettingsDictionay").GetValue(Nothing), Dictionary(Of String, MachineSpecificSetting))(EnumHelper.GetDescription(MachineSpecificSettings.Zalnevel_CheckPrinterOffsetX))
+        offset.SettingValue = "40"
+        Try
+            Dim layout As New CheckPrintingDesignerSettings With {.FontSize = 10}
+            CheckPrinter.PrintSample(layout)
+            CheckPrinter.PrintSample(layout)
+            ' The PDF printer reports no hard margin, so the left origin is the user offset alone.
+            Assert.That(field(GetType(CheckPrinter), "_LeftOrigin").GetValue(Nothing), Iz.EqualTo(40))
+        Finally
+            offset.SettingValue = "0"
+        End Try
+    End Sub
+
 End Class

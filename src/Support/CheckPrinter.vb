@@ -224,6 +224,9 @@ Namespace Support
             ' Convert inches to 1000ths of an inch:
             e.Graphics.PageScale = 0.001
 
+            ' Each page starts from the paper edge, so the user offset below is added once per page.
+            _LeftOrigin = 0
+            _TopOrigin = 0
             If e.PageSettings.PrinterSettings.DefaultPageSettings.HardMarginX > 0 Then
                 ' HardMarginX is in hundredths of an inch and the page works in thousandths, so
                 ' the value is multiplied by 10. It is negated because drawing starts at the
