@@ -49,6 +49,14 @@ Public Class NachaTests
         Assert.That(reader.PPDEntryDetailRecordList(0).ToString(), Iz.EqualTo(EntryLine))
         Assert.That(reader.BatchControlRecordItem.ToString(), Iz.EqualTo(BatchControlLine))
         Assert.That(reader.FileControlRecordItem.ToString(), Iz.EqualTo(FileControlLine))
+
+        ' Amounts past Int32's 2,147,483,647 cents still fit their 10- and 12-digit fields.
+        Dim bigEntry As String = EntryLine.Replace("0000025075", "3000000000")
+        Dim bigControl As String = FileControlLine.Replace("000000025075", "003000000000")
+        File.WriteAllLines(_path, {HeaderLine, BatchLine, bigEntry, BatchControlLine, bigControl})
+        reader = New NachaReader(_path)
+        Assert.That(reader.PPDEntryDetailRecordList(0).ToString(), Iz.EqualTo(bigEntry))
+        Assert.That(reader.FileControlRecordItem.ToString(), Iz.EqualTo(bigControl))
     End Sub
 
     <Test>

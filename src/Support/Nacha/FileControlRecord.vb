@@ -39,17 +39,16 @@ Public Class FileControlRecord
     Public Overloads Function ToString() As String
 
         Try
-            ' Totals pass through CInt, so a total above 2,147,483,647 cents (21,474,836.47
-            ' dollars) throws OverflowException here, although the 12-digit field holds more.
-            ' EntryHash uses CLng because ten digits exceed Int32.
+            ' Totals pass through CLng, like EntryHash, because their 12 digits can exceed the
+            ' Int32 maximum of 2,147,483,647 cents (21,474,836.47 dollars).
             Return String.Format("{0}{1:000000}{2:000000}{3:00000000}{4:0000000000}{5:000000000000}{6:000000000000}{7,39}",
                                  RecordTypeCode, _
                                  CInt(BatchCount), _
                                  CInt(BlockCount), _
                                  CInt(EntryAndAddendaCount), _
                                  CLng(EntryHash), _
-                                 CInt(CDbl(TotalDebitEntryDollarAmountInFile) * 100), _
-                                 CInt(CDbl(TotalCreditEntryDollarAmountInFile) * 100), _
+                                 CLng(CDbl(TotalDebitEntryDollarAmountInFile) * 100), _
+                                 CLng(CDbl(TotalCreditEntryDollarAmountInFile) * 100), _
                                  Reserved)
 
         Catch ex As Exception

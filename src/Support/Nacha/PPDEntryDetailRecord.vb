@@ -43,15 +43,15 @@ Public Class PPDEntryDetailRecord
     Public Overloads Function ToString() As String
 
         Try
-            ' Amount passes through CInt, so a value above 2,147,483,647 cents throws
-            ' OverflowException. TraceNumber is a String, which ignores the numeric format, so it
+            ' Amount passes through CLng, because its 10 digits can exceed the Int32 maximum of
+            ' 2,147,483,647 cents. TraceNumber is a String, which ignores the numeric format, so it
             ' is written exactly as read.
             Return String.Format("{0}{1}{2,9}{3,-17}{4:0000000000}{5,-15}{6,-22}{7,2}{8}{9:000000000000000}", _
                                  RecordTypeCode, _
                                  TransactionCode, _
                                  ReceivingDFIIndentification, _
                                  DFIAccountNumberHidden, _
-                                 CInt(CDbl(Amount) * 100), _
+                                 CLng(CDbl(Amount) * 100), _
                                  IndividualIdentificationNumber, _
                                  IndividualName, _
                                  DiscretionaryData, _
