@@ -24,7 +24,7 @@ Public Class NachaFileJobsTests
     End Sub
 
     ''' <summary>A mouse click at the middle of a cell (row -1: the column header) of a grid.</summary>
-    Private Shared Sub ClickCell(grid As DevExpress.XtraGrid.GridControl, column As Integer, row As Integer)
+    Friend Shared Sub ClickCell(grid As DevExpress.XtraGrid.GridControl, column As Integer, row As Integer)
         Dim dgv As DataGridView = grid.Controls.OfType(Of DataGridView)().First()
         Dim r As Rectangle = dgv.GetCellDisplayRectangle(column, row, False)
         Dim e As New MouseEventArgs(MouseButtons.Left, 1, r.X + r.Width \ 2, r.Y + r.Height \ 2, 0)

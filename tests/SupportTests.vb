@@ -59,6 +59,23 @@ Public Class SupportTests
     End Sub
 
     <Test>
+    Public Sub HeaderCheckBoxLetsAFailingRowStopTheToggle()
+        LoadAsSplash()
+        Dim checkbooks As List(Of BasicItem) = SharedObjects.DirectDepositBankAccounts.Where(Function(a) a.Value.IsBankAccountAuthorized).
+            Select(Function(a) New BasicItem(a.Value.BankName, 0, a.Key)).ToList()
+        Using prenote As New FrmPrenote(checkbooks)
+            prenote.Show()
+            Application.DoEvents()
+            Dim header As CheckBoxColumnHandler = CType(GetType(FrmPrenote).GetProperty("_colHander", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(prenote), CheckBoxColumnHandler)
+            AddHandler header.TogglingItem, Sub(s, e) If e.RowHandle = 1 Then Throw New InvalidOperationException("row 1 is locked")
+
+            Dim ex = Assert.Throws(Of TargetInvocationException)(Sub() NachaFileJobsTests.ClickCell(prenote.GridControl1, 0, -1))
+            Assert.That(ex.InnerException.Message, Iz.EqualTo("row 1 is locked"))
+            Assert.That(prenote.GridView1.GetRow(0).PrintCheck, Iz.True)
+        End Using
+    End Sub
+
+    <Test>
     Public Sub SamplePrintNeedsNoPaycheckAndAddsTheUserOffsetOnce()
         LoadAsSplash()
         Dim field As Func(Of Type, String, FieldInfo) = Function(owner, name) owner.GetField(name, BindingFlags.NonPublic Or BindingFlags.Static)

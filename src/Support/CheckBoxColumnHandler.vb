@@ -168,9 +168,10 @@ Namespace Support
 					OnToggleItem(rowHandle)
 				Next
 			Catch ex As Exception
+				Throw
 			Finally
 				' Runs even if a row fails, so the view never stays inside BeginDataUpdate and
-				' AfterCheckingAll always fires.
+				' AfterCheckingAll always fires; the row's error then reaches the caller.
 				_view.EndDataUpdate()
 				RaiseEvent AfterCheckingAll(Me, Nothing)
 			End Try
