@@ -585,7 +585,7 @@ Namespace Support
                     If _ChkPR.EIC IsNot Nothing Then
                         Dim eicPayment = Decimal.Parse(_ChkPR.EIC)
                         If (eicPayment <> 0) Then
-                            PrintText(g, eicPayment.ToString("n"), GetFontSize(g, fnt, s, RectF), blackBrush, RectF, format, True)
+                            PrintText(g, eicPayment.ToString("n"), GetFontSize(g, fnt, eicPayment.ToString("n"), RectF), blackBrush, RectF, format, True)
                         End If
                     End If
                     'YTD EIC
@@ -593,7 +593,7 @@ Namespace Support
                     If _ChkPR.YTDEIC IsNot Nothing Then
                         Dim eipYTD = Decimal.Parse(_ChkPR.YTDEIC)
                         If (eipYTD <> 0) Then
-                            PrintText(g, eipYTD.ToString("n"), GetFontSize(g, fnt, s, RectF), blackBrush, RectF, format, True)
+                            PrintText(g, eipYTD.ToString("n"), GetFontSize(g, fnt, eipYTD.ToString("n"), RectF), blackBrush, RectF, format, True)
                         End If
                     End If
 
