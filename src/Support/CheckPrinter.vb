@@ -131,6 +131,8 @@ Namespace Support
         Private Shared Sub StartPrint()
             ' Reset class level variables before each print job
             _PrintDocument = New PrintDocument
+            _PaperSize = Nothing
+            _PaperSource = Nothing
 
             Try
                 _PrintDocument.Print()
@@ -168,10 +170,9 @@ Namespace Support
 
             ' Portrait is forced because the layout assumes an 8.5 inch wide page.
             _PrintDocument.DefaultPageSettings.Landscape = False
-            ' _PaperSize and _PaperSource are shared and kept once found, so the name search runs
-            ' only on the first job in the process and later jobs reuse the match. Names are
-            ' compared case-insensitively. If no size is named "letter", the printer's own default
-            ' size stays and QueryPageSettings decides.
+            ' StartPrint clears _PaperSize and _PaperSource, so each job searches the names on its
+            ' own printer. Names are compared case-insensitively. If no size is named "letter", the
+            ' printer's own default size stays and QueryPageSettings decides.
             If _PaperSize Is Nothing Then
                 For Each ps As PaperSize In _PrintDocument.PrinterSettings.PaperSizes
                     If ps.PaperName.ToLower = "letter" Then
@@ -186,7 +187,7 @@ Namespace Support
 
             ' Set paper source if not set:
             If _PaperSource Is Nothing Then
-                ' Same caching rule for the paper source. If no source is named "automatically
+                ' Same search for the paper source. If no source is named "automatically
                 ' select", the printer's default tray is used.
                 For Each sp As PaperSource In _PrintDocument.PrinterSettings.PaperSources
                     If sp.SourceName.ToLower = "automatically select" Then
