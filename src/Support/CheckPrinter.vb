@@ -47,8 +47,9 @@ Namespace Support
                 Throw New ArgumentNullException("designerSettings")
             End If
             ' The layout is held in shared state because the PrintPage handler reads it, not the
-            ' caller.
+            ' caller. The empty list gives the page no paycheck, not the last one printed.
             _CheckPrintDesignerSettings = designerSettings
+            _PayCheckSummaryIds = New List(Of Integer)
             GetGlobalSettings()
             StartPrint()
 
@@ -130,6 +131,8 @@ Namespace Support
         Private Shared Sub StartPrint()
             ' Reset class level variables before each print job
             _PrintDocument = New PrintDocument
+            _PaperSize = Nothing
+            _PaperSource = Nothing
 
             Try
                 _PrintDocument.Print()
@@ -167,10 +170,9 @@ Namespace Support
 
             ' Portrait is forced because the layout assumes an 8.5 inch wide page.
             _PrintDocument.DefaultPageSettings.Landscape = False
-            ' _PaperSize and _PaperSource are shared and kept once found, so the name search runs
-            ' only on the first job in the process and later jobs reuse the match. Names are
-            ' compared case-insensitively. If no size is named "letter", the printer's own default
-            ' size stays and QueryPageSettings decides.
+            ' StartPrint clears _PaperSize and _PaperSource, so each job searches the names on its
+            ' own printer. Names are compared case-insensitively. If no size is named "letter", the
+            ' printer's own default size stays and QueryPageSettings decides.
             If _PaperSize Is Nothing Then
                 For Each ps As PaperSize In _PrintDocument.PrinterSettings.PaperSizes
                     If ps.PaperName.ToLower = "letter" Then
@@ -185,7 +187,7 @@ Namespace Support
 
             ' Set paper source if not set:
             If _PaperSource Is Nothing Then
-                ' Same caching rule for the paper source. If no source is named "automatically
+                ' Same search for the paper source. If no source is named "automatically
                 ' select", the printer's default tray is used.
                 For Each sp As PaperSource In _PrintDocument.PrinterSettings.PaperSources
                     If sp.SourceName.ToLower = "automatically select" Then
@@ -223,6 +225,9 @@ Namespace Support
             ' Convert inches to 1000ths of an inch:
             e.Graphics.PageScale = 0.001
 
+            ' Each page starts from the paper edge, so the user offset below is added once per page.
+            _LeftOrigin = 0
+            _TopOrigin = 0
             If e.PageSettings.PrinterSettings.DefaultPageSettings.HardMarginX > 0 Then
                 ' HardMarginX is in hundredths of an inch and the page works in thousandths, so
                 ' the value is multiplied by 10. It is negated because drawing starts at the
@@ -581,7 +586,7 @@ Namespace Support
                     If _ChkPR.EIC IsNot Nothing Then
                         Dim eicPayment = Decimal.Parse(_ChkPR.EIC)
                         If (eicPayment <> 0) Then
-                            PrintText(g, eicPayment.ToString("n"), GetFontSize(g, fnt, s, RectF), blackBrush, RectF, format, True)
+                            PrintText(g, eicPayment.ToString("n"), GetFontSize(g, fnt, eicPayment.ToString("n"), RectF), blackBrush, RectF, format, True)
                         End If
                     End If
                     'YTD EIC
@@ -589,7 +594,7 @@ Namespace Support
                     If _ChkPR.YTDEIC IsNot Nothing Then
                         Dim eipYTD = Decimal.Parse(_ChkPR.YTDEIC)
                         If (eipYTD <> 0) Then
-                            PrintText(g, eipYTD.ToString("n"), GetFontSize(g, fnt, s, RectF), blackBrush, RectF, format, True)
+                            PrintText(g, eipYTD.ToString("n"), GetFontSize(g, fnt, eipYTD.ToString("n"), RectF), blackBrush, RectF, format, True)
                         End If
                     End If
 

@@ -29,7 +29,7 @@ Namespace Support.Base.Generics
     ''' Snapshot of the items before the first sort or filter. An empty snapshot means no view is
     ''' applied; sorting and filtering share this one snapshot.
     ''' </summary>
-    Private _originalCollection As List(Of T) = New List(Of T)
+    Protected _originalCollection As List(Of T) = New List(Of T)
     Private _sortDescriptions As ListSortDescriptionCollection = New ListSortDescriptionCollection
     Private _filterString As String = Nothing
 
@@ -187,15 +187,20 @@ Namespace Support.Base.Generics
 
       If _sorted Then
         ' Rebuilds the list in its order from before the first sort or filter, then sends one
-        ' reset so grids reload.
-        Clear()
+        ' reset so grids reload. While a filter is applied, only its rows come back and the
+        ' snapshot stays for RemoveFilter.
+        If _filtered Then
+          UpdateFilter()
+        Else
+          Clear()
 
-        Dim item As T
-        For Each item In _originalCollection 'Revert back to the original list
-          Add(item)
-        Next
+          Dim item As T
+          For Each item In _originalCollection 'Revert back to the original list
+            Add(item)
+          Next
 
-        _originalCollection.Clear()
+          _originalCollection.Clear()
+        End If
         _sortProperty = Nothing
         _sorted = False
         AllowNew = True
@@ -230,8 +235,9 @@ Namespace Support.Base.Generics
           RemoveFilter()
         Else
           _filterString = value.Trim
-          _filtered = True
+          ' Flagged only once the filter applied, so a refused filter leaves nothing to undo.
           UpdateFilter()
+          _filtered = True
         End If
       End Set
     End Property
@@ -320,9 +326,10 @@ Namespace Support.Base.Generics
       ' leading and trailing wildcards.
       If filterComparisonType = FilterComparisonType.Like Then filterValue = filterValue.Trim("%"c)
 
-      ' The name must match a property of T. Each item's value for it must be non-null for
-      ' ToString to succeed.
+      ' The name must match a property of T, or the filter is refused before the list changes. A
+      ' null value reads as empty text.
       Dim filterPropertyDescriptor As PropertyDescriptor = System.ComponentModel.TypeDescriptor.GetProperties(GetType(T))(filterPropertyName)
+      If filterPropertyDescriptor Is Nothing Then Throw New NotSupportedException("Unable to find filter property")
 
       ' The snapshot is taken only once, so a new filter is applied to the full original list, not
       ' the current filtered rows.
@@ -338,7 +345,7 @@ Namespace Support.Base.Generics
       For Each item As T In workingCollection
 
         Dim isMatch As Boolean = False
-        Dim value As String = filterPropertyDescriptor.GetValue(item).ToString().ToLowerInvariant
+        Dim value As String = Convert.ToString(filterPropertyDescriptor.GetValue(item)).ToLowerInvariant
 
         Select Case filterComparisonType
           Case FilterComparisonType.Equality
@@ -468,7 +475,8 @@ Namespace Support.Base.Generics
     ''' <remarks></remarks>
     Public NotOverridable Overrides Sub CancelChanges()
 
-      Dim changes As List(Of T) = GetChanges()
+      ' While a sort or filter is applied the snapshot holds every item, hidden ones included.
+      Dim changes As List(Of T) = If(_originalCollection.Count = 0, GetChanges(), _originalCollection.FindAll(Function(item) item.IsNew OrElse item.IsDirty))
 
       SyncLock changes
         For Each item As T In changes
@@ -476,9 +484,10 @@ Namespace Support.Base.Generics
           ' affect this list's dirty state.
           If item.IsNew Then
             RemoveHandler item.DirtyChanged, AddressOf HandleItemDirtyChanged
-            ' Removing from Items directly bypasses RemoveItem, so no ListChanged event is raised
-            ' for it.
-            Items.RemoveAt(Items.IndexOf(item))
+            ' Removed from the snapshot too, so undoing a sort or filter does not bring it back. A
+            ' hidden item is not in Items, so Remove leaves Items as it is.
+            _originalCollection.Remove(item)
+            Items.Remove(item)
           Else
             item.RevertToLoadedData()
           End If
@@ -486,6 +495,8 @@ Namespace Support.Base.Generics
       End SyncLock
 
       SetDirty(False)
+      ' Items was changed directly, bypassing RemoveItem, so one reset makes bound grids reload.
+      OnListChanged(resetEvent)
 
     End Sub
 
