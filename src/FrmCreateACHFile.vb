@@ -34,8 +34,8 @@ Public Class FrmCreateACHFile
     ''' Cents held as Integer, so one batch total can hold at most 2,147,483,647 cents (about 21.47
     ''' million dollars).
     ''' </summary>
-    Private _totalCreditEntries As Integer  'No penny total (amount * 100)
-    Private _totalDebitEntries As Integer   'No Penny Total (amount * 100)
+    Private _totalCreditEntries As Long  'No penny total (amount * 100)
+    Private _totalDebitEntries As Long   'No Penny Total (amount * 100)
 
 
     ''' <summary>

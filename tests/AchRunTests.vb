@@ -144,6 +144,19 @@ Public Class AchRunTests
     End Sub
 
     <Test>
+    Public Sub TotalsPastInt32CentsFitTheControlRecords()
+        Dim form As FrmCreateACHFile = OpenWizard()
+        form.CkeTestNoPrint.Checked = True
+        Dim checks = DirectCast(GetType(FrmCreateACHFile).GetField("_checkList", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(form), List(Of BatchPrintCheck))
+        checks(0).Amount = 30000000D
+        Dim messages = Run(form, "Yes", "OK")
+        form.Close()
+        Assert.That(messages.Last(), Iz.EqualTo("Test ACH file created successfully for 3 checks"))
+        Dim total As String = (checks.Sum(Function(c) c.Amount) * 100).ToString("000000000000")
+        Assert.That(AchLines("TESTACH").Where(Function(l) l.Contains(total)).Select(Function(l) l(0)), Iz.EqualTo({"8"c, "9"c}), "the batch and file control totals")
+    End Sub
+
+    <Test>
     Public Sub OffsetCheckbookGetsABalancedFile()
         _changesSample = True
         Using setup As New FrmBankAccountSetup(11, "1020 Payroll Checking"), answers As New DialogAnswerer("Yes", "OK")
