@@ -31,8 +31,8 @@ Public Class FrmCreateACHFile
     ''' </summary>
     Private _entryHash As Long 'Individual account routing number hash
     ''' <summary>
-    ''' Cents held as Integer, so one batch total can hold at most 2,147,483,647 cents (about 21.47
-    ''' million dollars).
+    ''' Cents held as Long, so a batch total fills the 12-digit control record fields past the
+    ''' Integer limit of 2,147,483,647 cents (about 21.47 million dollars).
     ''' </summary>
     Private _totalCreditEntries As Long  'No penny total (amount * 100)
     Private _totalDebitEntries As Long   'No Penny Total (amount * 100)
