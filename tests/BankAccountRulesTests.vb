@@ -100,7 +100,7 @@ Public Class BankAccountRulesTests
             Assert.That(answers.Messages, Iz.EqualTo({"Employee's Direct Deposit Information has been successfully saved.", "Employee's Direct Deposit Information has been successfully saved."}),
                         "a second save of the masked account number")
 
-            DatabaseHelper.DatabaseConnection = "Data Source=127.0.0.1,1;Initial Catalog=payroll;User ID=sa;Password=sa;Connect Timeout=2"
+            DatabaseHelper.DatabaseConnection = UnreachableConnectionString
             form.BtnDelete.PerformClick()
             Assert.That(answers.Messages.Last(), Does.StartWith("Unable to delete Employee's Direct Deposit Information."))
             DatabaseHelper.DatabaseConnection = ConnectionString

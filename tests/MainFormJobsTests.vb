@@ -170,7 +170,7 @@ Public Class MainFormJobsTests
             Collections.ExtraDataCollections.GetExtrasDataRecords()
             Assert.That(SharedObjects.DirectDepositBankAccounts(10).Comment, Iz.EqualTo("PAYROLL ONLY"), "stored")
 
-            DatabaseHelper.DatabaseConnection = "Data Source=127.0.0.1,1;Initial Catalog=payroll;User ID=sa;Password=sa;Connect Timeout=2"
+            DatabaseHelper.DatabaseConnection = UnreachableConnectionString
             form.BtnDelete.PerformClick()
             Assert.That(answers.Messages.Last(), Does.StartWith("Unable to delete bank Information."))
             DatabaseHelper.DatabaseConnection = ConnectionString

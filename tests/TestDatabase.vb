@@ -10,6 +10,9 @@ Friend Module TestDatabase
     Friend ReadOnly ConnectionString As String =
         If(Environment.GetEnvironmentVariable("PAYROLL_CONNECTION"), "Data Source=127.0.0.1,14330;Initial Catalog=payroll;User ID=sa;Password=sa")
 
+    ''' <summary>A database no one listens on, for a save or delete that must fail.</summary>
+    Friend Const UnreachableConnectionString As String = "Data Source=127.0.0.1,1;Initial Catalog=payroll;User ID=sa;Password=sa;Connect Timeout=2"
+
     Friend Sub LoadAsSplash(Optional userId As Integer = 1)
         DatabaseHelper.DatabaseConnection = ConnectionString
         SharedObjects.School = School.Load(1)
