@@ -102,11 +102,11 @@ Public NotInheritable Class DatabaseHelper
                 dal.Query = "SELECT value FROM fn_listextendedproperty('VER', default, default, default, default, default, default)"
                 Dim obj As Object = dal.ExecuteScalar
                 If Not obj Is Nothing Then
-                    Dim Temp As String = obj.ToString
-                    If Temp.Split("."c).Length = 3 Then
-                        Temp = Temp & ".0"
+                    Dim versionText As String = obj.ToString
+                    If versionText.Split("."c).Length = 3 Then
+                        versionText = versionText & ".0"
                     End If
-                    databaseVersion = New Version(Temp)
+                    databaseVersion = New Version(versionText)
                 End If
             End Using
         Catch
