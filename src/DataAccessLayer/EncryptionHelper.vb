@@ -19,7 +19,7 @@ Friend NotInheritable Class EncryptionHelper
 
         Dim initialBytes As Byte() = BitConverter.GetBytes(password)
         Dim additionalSalt As Byte() = New Byte() {0, 0, 0, 0, 0, 0, 0, 0, 0}
-        Dim saltedPassword As Byte() = New Byte((initialBytes.Length + additionalSalt.Length) + 0) {}
+        Dim saltedPassword As Byte() = New Byte(initialBytes.Length + additionalSalt.Length) {}
 
         Array.Copy(initialBytes, saltedPassword, initialBytes.Length)
         Array.Copy(additionalSalt, 0, saltedPassword, initialBytes.Length, additionalSalt.Length)
