@@ -4,7 +4,7 @@ Namespace Data
         Public Shared Function ValidateRoutingNumber(numToCheck As String) As Boolean
             Dim i As Integer          ' Position counter
             Dim Sum As Integer          ' Check sum
-            Dim RoutingNum As Integer          ' Check digit
+            Dim Digit As Integer          ' One digit: the first, then the check digit
             Dim RoutingInt As Integer   ' Routing number
 #Region "Error Handling"
             If String.IsNullOrEmpty(numToCheck) = True Then
@@ -21,9 +21,9 @@ Namespace Data
                 Return False
             End If
             'fail if first digit is a 5 
-            RoutingNum = Integer.Parse(CStr(numToCheck.Chars(0)))
+            Digit = Integer.Parse(CStr(numToCheck.Chars(0)))
             ' A leading 5 is rejected before the checksum runs.
-            If RoutingNum = 5 Then
+            If Digit = 5 Then
                 Return False
             End If
             ' This also rejects all zeros, whose weighted sum of 0 would otherwise match a check
@@ -40,20 +40,20 @@ Namespace Data
                 ' multiply each digit by its weight (3 7 1 3 7 1 3 7) and sum
                 Sum += Byte.Parse(CStr(numToCheck.Chars(i))) * Byte.Parse(CStr(37137137.ToString().Chars(i)))
             Next i
-            Dim RemainderInt As Integer 'this should be a whole number
+            Dim RoundedUpSum As Integer 'the sum rounded up to a multiple of 10
             If Sum Mod 10 = 0 Then
-                RemainderInt = Sum
+                RoundedUpSum = Sum
             Else
                 ' Rounds up to the next multiple of 10, so a sum of 15 becomes 20.
-                RemainderInt = Sum + 10 - (Sum Mod 10)
+                RoundedUpSum = Sum + 10 - (Sum Mod 10)
             End If
 
             ' The check digit is the gap, 20 - 15 = 5. A sum already divisible by 10 needs a check
             ' digit of 0.
-            Sum = RemainderInt - Sum
-            RoutingNum = Integer.Parse(CStr(numToCheck.Chars(numToCheck.Length - 1)))
+            Sum = RoundedUpSum - Sum
+            Digit = Integer.Parse(CStr(numToCheck.Chars(numToCheck.Length - 1)))
 
-            If Sum = RoutingNum Then
+            If Sum = Digit Then
 
                 Return True
             Else
