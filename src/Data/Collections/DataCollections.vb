@@ -8,7 +8,7 @@ Namespace Data.Collections
 
     Public NotInheritable Class GLAccountReadOnlyList
         Inherits List(Of GLAccountReadOnly)
-        Private _SysOwnwdBlankItem As GLAccountReadOnly = Nothing
+        Private _sysOwnedBlankItem As GLAccountReadOnly = Nothing
         Private _keyIDToFind As Integer
         ''' <summary>
         ''' Every GetList call overwrites these fields and FilterList reads them. Two filter calls
@@ -62,7 +62,7 @@ Namespace Data.Collections
                             End If
 
                             ' The row with GLAccountID -1 gets no full description and is kept as
-                            ' the blank item below. If no such row exists, SysOwnwdBlankItem stays
+                            ' the blank item below. If no such row exists, SysOwnedBlankItem stays
                             ' Nothing.
                             If item._gLAccountID = -1 Then
                             Else
@@ -81,7 +81,7 @@ Namespace Data.Collections
                             Me.Add(item)
 
                             If item.GLAccountId = -1 Then
-                                _SysOwnwdBlankItem = item
+                                _sysOwnedBlankItem = item
                             End If
 
                         Next
@@ -103,9 +103,9 @@ Namespace Data.Collections
             Return item.PrimaryKey = _keyIDToFind
         End Function
 
-        Public ReadOnly Property SysOwnwdBlankItem() As GLAccountReadOnly
+        Public ReadOnly Property SysOwnedBlankItem() As GLAccountReadOnly
             Get
-                Return _SysOwnwdBlankItem
+                Return _sysOwnedBlankItem
             End Get
         End Property
 
