@@ -159,11 +159,11 @@ Namespace Data.Collections
             Dim list As List(Of GLAccountReadOnly) = GetFilteredList()
 
             'in filtered list, alphaSortOrder is manually set due to primary sort order by how many accounts link to AP batch for same, very tedious/inefficient to have GetFilteredList() resort the returned list.
-            For Each tmp As GLAccountReadOnly In list
+            For Each account As GLAccountReadOnly In list
                 ' For example, a BankAcctSortOrder of 3 gives an alpha sort order of 103. Rows
                 ' whose BankAcctSortOrder was NULL keep whatever _checkBookSortOrder the item
                 ' started with.
-                tmp._alphaSortOrder = tmp._checkBookSortOrder + 100 'see GLAccountReadOnly for how this value is comprised
+                account._alphaSortOrder = account._checkBookSortOrder + 100 'see GLAccountReadOnly for how this value is comprised
             Next
 
             Return list
@@ -416,7 +416,7 @@ Namespace Data.Collections
         Inherits EditableCollection(Of EmployeeBenefitEarned)
 
         Public Shared Function LoadByEmployeeSchoolID(ByVal employeeSchoolID As Integer) As EmployeeBenefitEarnedCollection
-            Dim item As New EmployeeBenefitEarnedCollection
+            Dim collection As New EmployeeBenefitEarnedCollection
 
             Using da As New SqlDataAccessLayer
                 da.CreateConnection(DatabaseHelper.GetConnectionString)
@@ -428,25 +428,25 @@ Namespace Data.Collections
                     ' A missing table gives an empty collection rather than an error.
                     If dt IsNot Nothing Then
 
-                        Dim tmp As EmployeeBenefitEarned
+                        Dim benefitEarned As EmployeeBenefitEarned
 
                         For i As Integer = 0 To dt.Rows.Count - 1
 
-                            tmp = New EmployeeBenefitEarned
-                            tmp.EmployeeBenefitEarnedId = CType(dt.Rows(i)("EmployeeBenefitEarnedId"), Integer)
-                            tmp.EmployeeSchoolId = CType(dt.Rows(i)("EmployeeSchoolID"), Integer)
-                            tmp.EarnedDate = CType(dt.Rows(i)("EarnedDate"), Date)
-                            tmp.HoursEarned = CType(dt.Rows(i)("HoursEarned"), Decimal)
-                            tmp.PayCodeId = CType(dt.Rows(i)("PayCodeID"), Integer)
-                            tmp.Comment = CType(dt.Rows(i)("Comment"), String)
+                            benefitEarned = New EmployeeBenefitEarned
+                            benefitEarned.EmployeeBenefitEarnedId = CType(dt.Rows(i)("EmployeeBenefitEarnedId"), Integer)
+                            benefitEarned.EmployeeSchoolId = CType(dt.Rows(i)("EmployeeSchoolID"), Integer)
+                            benefitEarned.EarnedDate = CType(dt.Rows(i)("EarnedDate"), Date)
+                            benefitEarned.HoursEarned = CType(dt.Rows(i)("HoursEarned"), Decimal)
+                            benefitEarned.PayCodeId = CType(dt.Rows(i)("PayCodeID"), Integer)
+                            benefitEarned.Comment = CType(dt.Rows(i)("Comment"), String)
 
-                            item.Add(tmp)
+                            collection.Add(benefitEarned)
                         Next
                     End If
                 End Using
             End Using
 
-            Return item
+            Return collection
 
         End Function
 
@@ -455,7 +455,7 @@ Namespace Data.Collections
         ''' differs.
         ''' </summary>
         Public Shared Function LoadByEmployeeSchoolIDDateRange(ByVal employeeSchoolID As Integer, ByVal startDate As Date, ByVal endDate As Date) As EmployeeBenefitEarnedCollection
-            Dim item As New EmployeeBenefitEarnedCollection
+            Dim collection As New EmployeeBenefitEarnedCollection
 
             Using da As New SqlDataAccessLayer
                 da.CreateConnection(DatabaseHelper.GetConnectionString)
@@ -466,30 +466,30 @@ Namespace Data.Collections
 
                     If dt IsNot Nothing Then
 
-                        Dim tmp As EmployeeBenefitEarned
+                        Dim benefitEarned As EmployeeBenefitEarned
 
                         For i As Integer = 0 To dt.Rows.Count - 1
 
-                            tmp = New EmployeeBenefitEarned
-                            tmp.EmployeeBenefitEarnedId = CType(dt.Rows(i)("EmployeeBenefitEarnedId"), Integer)
-                            tmp.EmployeeSchoolId = CType(dt.Rows(i)("EmployeeSchoolID"), Integer)
-                            tmp.EarnedDate = CType(dt.Rows(i)("EarnedDate"), Date)
-                            tmp.HoursEarned = CType(dt.Rows(i)("HoursEarned"), Decimal)
-                            tmp.PayCodeId = CType(dt.Rows(i)("PayCodeID"), Integer)
-                            tmp.Comment = CType(dt.Rows(i)("Comment"), String)
+                            benefitEarned = New EmployeeBenefitEarned
+                            benefitEarned.EmployeeBenefitEarnedId = CType(dt.Rows(i)("EmployeeBenefitEarnedId"), Integer)
+                            benefitEarned.EmployeeSchoolId = CType(dt.Rows(i)("EmployeeSchoolID"), Integer)
+                            benefitEarned.EarnedDate = CType(dt.Rows(i)("EarnedDate"), Date)
+                            benefitEarned.HoursEarned = CType(dt.Rows(i)("HoursEarned"), Decimal)
+                            benefitEarned.PayCodeId = CType(dt.Rows(i)("PayCodeID"), Integer)
+                            benefitEarned.Comment = CType(dt.Rows(i)("Comment"), String)
 
                             ' Every row for the employee is fetched, and the range is applied here
                             ' with both ends inclusive. If EarnedDate carries a time, an endDate
                             ' at midnight excludes later entries on that day.
-                            If tmp.EarnedDate >= startDate AndAlso tmp.EarnedDate <= endDate Then
-                                item.Add(tmp)
+                            If benefitEarned.EarnedDate >= startDate AndAlso benefitEarned.EarnedDate <= endDate Then
+                                collection.Add(benefitEarned)
                             End If
                         Next
                     End If
                 End Using
             End Using
 
-            Return item
+            Return collection
 
         End Function
 
@@ -620,7 +620,7 @@ Namespace Data.Collections
         Inherits EditableCollection(Of MachineSpecificSetting)
 
         Public Shared Function LoadByMachineName(ByVal machineName As String) As MachineSpecificSettingCollection
-            Dim item As New MachineSpecificSettingCollection
+            Dim collection As New MachineSpecificSettingCollection
 
             Using da As SqlDataAccessLayer = New SqlDataAccessLayer()
                 da.CreateConnection(DatabaseHelper.GetConnectionString, Nothing)
@@ -629,23 +629,23 @@ Namespace Data.Collections
                 da.AddParameter("@MachineName", machineName)
 
                 Using dt As DataTable = da.ExecuteDataTable()
-                    Dim tmp As MachineSpecificSetting
+                    Dim setting As MachineSpecificSetting
 
                     For i As Integer = 0 To dt.Rows.Count - 1
-                        tmp = New MachineSpecificSetting()
+                        setting = New MachineSpecificSetting()
 
-                        tmp.MachineSettingId = CType(dt.Rows(i)("MachineSettingId"), Integer)
-                        tmp.MachineName = CType(dt.Rows(i)("MachineName"), String)
-                        tmp.SettingKey = CType(dt.Rows(i)("SettingKey"), String)
-                        tmp.SettingValue = CType(dt.Rows(i)("SettingValue"), String)
+                        setting.MachineSettingId = CType(dt.Rows(i)("MachineSettingId"), Integer)
+                        setting.MachineName = CType(dt.Rows(i)("MachineName"), String)
+                        setting.SettingKey = CType(dt.Rows(i)("SettingKey"), String)
+                        setting.SettingValue = CType(dt.Rows(i)("SettingValue"), String)
 
-                        item.Add(tmp)
+                        collection.Add(setting)
                     Next
 
                 End Using
             End Using
 
-            Return item
+            Return collection
         End Function
 
         Public Shared Function LoadByTypeMachineName(ByVal machineName As String, ByVal type As String) As MachineSpecificSettingCollection
@@ -659,7 +659,7 @@ Namespace Data.Collections
                 Throw New ArgumentException("Type must be 'Zalnevel', 'Checkin', or 'Timeclock'")
             End If
 
-            Dim item As New MachineSpecificSettingCollection
+            Dim collection As New MachineSpecificSettingCollection
 
             Using da As SqlDataAccessLayer = New SqlDataAccessLayer()
                 da.CreateConnection(DatabaseHelper.GetConnectionString, Nothing)
@@ -669,23 +669,23 @@ Namespace Data.Collections
                 da.AddParameter("@Type", type)
 
                 Using dt As DataTable = da.ExecuteDataTable()
-                    Dim tmp As MachineSpecificSetting
+                    Dim setting As MachineSpecificSetting
 
                     For i As Integer = 0 To dt.Rows.Count - 1
-                        tmp = New MachineSpecificSetting()
+                        setting = New MachineSpecificSetting()
 
-                        tmp.MachineSettingId = CType(dt.Rows(i)("MachineSettingId"), Integer)
-                        tmp.MachineName = CType(dt.Rows(i)("MachineName"), String)
-                        tmp.SettingKey = CType(dt.Rows(i)("SettingKey"), String)
-                        tmp.SettingValue = CType(dt.Rows(i)("SettingValue"), String)
+                        setting.MachineSettingId = CType(dt.Rows(i)("MachineSettingId"), Integer)
+                        setting.MachineName = CType(dt.Rows(i)("MachineName"), String)
+                        setting.SettingKey = CType(dt.Rows(i)("SettingKey"), String)
+                        setting.SettingValue = CType(dt.Rows(i)("SettingValue"), String)
 
-                        item.Add(tmp)
+                        collection.Add(setting)
                     Next
 
                 End Using
             End Using
 
-            Return item
+            Return collection
         End Function
 
     End Class
@@ -695,7 +695,7 @@ Namespace Data.Collections
 
         Friend Shared Function LoadByPayCheckSummaryID(ByVal payCheckSummaryID As Integer) As MiscExpensesCollection
 
-            Dim item As New MiscExpensesCollection
+            Dim collection As New MiscExpensesCollection
 
             Using da As SqlDataAccessLayer = New SqlDataAccessLayer
 
@@ -704,20 +704,20 @@ Namespace Data.Collections
                 da.Query = "PR_MiscExpenses_ReadByPayCheckSummaryID"
                 da.AddParameter("@PayCheckSummaryID", payCheckSummaryID)
 
-                Dim tmp As MiscExpenses
+                Dim expense As MiscExpenses
 
                 Using dt As DataTable = da.ExecuteDataTable
 
                     For i As Integer = 0 To dt.Rows.Count - 1 Step 1
-                        tmp = New MiscExpenses
+                        expense = New MiscExpenses
 
-                        tmp.MiscExpensesId = CType(dt.Rows(i)("MiscExpensesID"), Integer)
-                        tmp.PayCheckSummaryId = CType(dt.Rows(i)("PayCheckSummaryID"), Integer)
-                        tmp.GLAccountId = CType(dt.Rows(i)("GLAccountID"), Integer)
-                        tmp.Comment = CType(dt.Rows(i)("Comment"), String)
-                        tmp.Amount = CType(dt.Rows(i)("Amount"), Decimal)
+                        expense.MiscExpensesId = CType(dt.Rows(i)("MiscExpensesID"), Integer)
+                        expense.PayCheckSummaryId = CType(dt.Rows(i)("PayCheckSummaryID"), Integer)
+                        expense.GLAccountId = CType(dt.Rows(i)("GLAccountID"), Integer)
+                        expense.Comment = CType(dt.Rows(i)("Comment"), String)
+                        expense.Amount = CType(dt.Rows(i)("Amount"), Decimal)
 
-                        item.Add(tmp)
+                        collection.Add(expense)
 
                     Next
 
@@ -725,7 +725,7 @@ Namespace Data.Collections
 
             End Using
 
-            Return item
+            Return collection
 
         End Function
 
