@@ -55,7 +55,7 @@ Public Class DirectDepositBankAccount
     Try
       ' Data1 is decrypted with the GL key. If that fails, both the routing number and Data1 are
       ' cleared, so the next Save stores an encrypted empty value.
-      Me.RoutingNumber = ExtraData.Decrypt(ExtraDataItem.Data1, GLKeyNumber).ToString
+      Me.RoutingNumber = ExtraData.Decrypt(ExtraDataItem.Data1, GLKeyNumber)
     Catch ex As Exception
       Me.RoutingNumber = ""
       ExtraDataItem.Data1 = ""

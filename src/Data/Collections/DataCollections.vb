@@ -331,7 +331,7 @@ Namespace Data.Collections
                                     ' Any exception from Decrypt leaves the routing number empty
                                     ' instead of failing the whole list. ParseData still runs
                                     ' afterwards.
-                                    item.RoutingNumber = ExtraData.Decrypt(exd.Data1, item.PersonId).ToString
+                                    item.RoutingNumber = ExtraData.Decrypt(exd.Data1, item.PersonId)
                                 Catch ex As Exception
                                     item.RoutingNumber = ""
                                 End Try
@@ -394,7 +394,7 @@ Namespace Data.Collections
                             Try
                                 ' A failed decrypt leaves the routing number empty, and ParseData2
                                 ' still runs.
-                                item.RoutingNumber = ExtraData.Decrypt(exd.Data1, item.PersonID).ToString
+                                item.RoutingNumber = ExtraData.Decrypt(exd.Data1, item.PersonID)
                             Catch ex As Exception
                                 item.RoutingNumber = ""
                             End Try
