@@ -562,7 +562,7 @@ Namespace Data.Collections
                 da.CreateConnection(DatabaseHelper.GetConnectionString(), Nothing)
 
                 da.Query = "G_ExtrasData_GetInfoByExtraId"
-                da.AddParameter("@ExtraID", 200)  ' dummy one 
+                da.AddParameter("@ExtraID", Support.Constants.EXTRA_ID)  ' dummy one 
 
                 Using dt As DataTable = da.ExecuteDataTable
                     If (dt IsNot Nothing) Then
@@ -577,7 +577,7 @@ Namespace Data.Collections
                             ' Only Data2 is trimmed. Data1 is compared verbatim with today's date
                             ' text for FMI_ keys.
                             item.Data2 = dt.Rows(row)("Data2").ToString.Trim()
-                            If (item.RecordType = 1) Then
+                            If (item.RecordType = SharedObjects.RecType.AccountData) Then
                                 ' Record type 1 goes into an Integer-keyed dictionary. KeyValue is
                                 ' a string, so it is converted implicitly and a non-numeric key
                                 ' throws InvalidCastException. Dictionary.Add also throws on a
@@ -586,11 +586,11 @@ Namespace Data.Collections
                                 Dim dba As New DirectDepositBankAccount(item)
                                 ' not sure this is ever used though, or if it really is desired.
                                 SharedObjects.DirectDepositBankAccounts.Add(item.KeyValue, dba)
-                            ElseIf (item.RecordType = 2) Then
+                            ElseIf (item.RecordType = SharedObjects.RecType.EmployeeData) Then
                                 ' The same conversion and duplicate-key rules apply here. PersonID
                                 ' is the key the employee and check loaders look up.
                                 SharedObjects.EmployeeExtraDataDictionary.Add(item.KeyValue, item)
-                            ElseIf (item.RecordType = 3) Then
+                            ElseIf (item.RecordType = SharedObjects.RecType.General) Then
                                 ' Entries whose key starts with FMI_ keep a date in Data1 in the
                                 ' form "dd MMM yyyy". When that text is not today's date, the
                                 ' in-memory copy is moved to today and Data2 is reset to "0".
