@@ -16,8 +16,8 @@ Public Class DirectDepositBankAccount
   Public Property Comment As String = ""
   Public Property BankAccountNumberHidden As String
   Public Property BankAccountNumber As String
-  Public Property IsOffSetAccount As boolean
-  Public Property FileType As int32
+  Public Property IsOffSetAccount As Boolean
+  Public Property FileType As Int32
 
   Public Property ExtraDataItem As ExtraData
 
@@ -42,9 +42,9 @@ Public Class DirectDepositBankAccount
     GLKeyNumber = bankGLID
     SchoolID = -1
     ExtraDataItem = New ExtraData
-    ExtraDataItem.ExtraID = 200
+    ExtraDataItem.ExtraID = Support.Constants.EXTRA_ID
     ExtraDataItem.SchoolId = -1
-    ExtraDataItem.RecordType = 1
+    ExtraDataItem.RecordType = SharedObjects.RecType.AccountData
     ExtraDataItem.KeyValue = bankGLID
 
   End Sub
@@ -109,7 +109,7 @@ Public Class DirectDepositBankAccount
   ''' count leaves the properties unchanged. Fields 3 and 7 must be numeric.
   ''' </summary>
   Private Sub ParseData2()
-    Dim values As String() = Split(ExtraDataItem.Data2, ChrW(30))
+    Dim values As String() = Split(ExtraDataItem.Data2, Support.Constants.char30)
     If values.Length = 8 Then
       Me.CompanyIDNumber = values(0).Trim
       Me.NameOnBankAccount = values(1).Trim
@@ -130,7 +130,7 @@ Public Class DirectDepositBankAccount
   Private Function CodeData2() As String
     Return String.Format("{0}{8}{1}{8}{2}{8}{3}{8}{4}{8}{5}{8}{6}{8}{7}", Me.CompanyIDNumber.Trim, Me.NameOnBankAccount.Trim, Me.BankName.Trim,
                          Me.AccountType.ToString, Me.BankAccountNumberHidden, IIf(Me.IsOffSetAccount, "YES", "NO"), Me.Comment.Trim, Me.FileType,
-                         ChrW(30))
+                         Support.Constants.char30)
   End Function
 
   Private Sub RefreshExtraData()
