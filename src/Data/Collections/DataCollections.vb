@@ -64,8 +64,7 @@ Namespace Data.Collections
                             ' The row with GLAccountID -1 gets no full description and is kept as
                             ' the blank item below. If no such row exists, SysOwnedBlankItem stays
                             ' Nothing.
-                            If item._gLAccountID = -1 Then
-                            Else
+                            If item._gLAccountID <> -1 Then
                                 item._fullDescription = item._gLAccountNumber + "  " + item._description
                             End If
 
