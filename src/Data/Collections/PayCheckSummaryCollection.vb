@@ -24,10 +24,9 @@ Public NotInheritable Class PayCheckSummaryCollection
     ''' </summary>
     Public Shared Function GetCheckBooks(ByVal schoolID As Integer) As List(Of Support.BasicItem)
         Dim checkBooks As New List(Of Support.BasicItem)
-        Dim spGetCheckBooks As String = "PR_PayCheckSummary_GetGLAccountIDs"
         Using sql As New SqlDataAccessLayer
             sql.CreateConnection(DatabaseHelper.GetConnectionString)
-            sql.Query = spGetCheckBooks
+            sql.Query = "PR_PayCheckSummary_GetGLAccountIDs"
             sql.AddParameter("@SchoolID", schoolID)
             Dim bi As Support.BasicItem
             ' The reader is disposed before the connection that feeds it, because the Using blocks
