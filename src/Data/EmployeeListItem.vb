@@ -51,15 +51,15 @@ Public Class EmployeeListItem
     ''' touched here.
     ''' </summary>
     Public Sub ParseData(exData As ExtraData)
-        Dim test() As String = Split(exData.Data2, ChrW(30))
-        If test.Length = 6 Then
-            Me.AccountNumber = test(0).Trim
-            Me.NameOnBankAccount = test(1).Trim
-            Me.BankName = test(2).Trim
-            Me.AccountHolderPhone = test(3).Trim
-            Me.IndividualIdentification = test(4).Trim
+        Dim values() As String = Split(exData.Data2, ChrW(30))
+        If values.Length = 6 Then
+            Me.AccountNumber = values(0).Trim
+            Me.NameOnBankAccount = values(1).Trim
+            Me.BankName = values(2).Trim
+            Me.AccountHolderPhone = values(3).Trim
+            Me.IndividualIdentification = values(4).Trim
             ' CInt throws if the sixth field is not numeric.
-            Me.AccountType = CInt(test(5))
+            Me.AccountType = CInt(values(5))
         Else
             Me.AccountNumber = ""
             Me.NameOnBankAccount = ""
