@@ -48,7 +48,7 @@ Public Class Security
     ''' allowed.
     ''' </summary>
     Public Shared Function IsUserAuthorized() As Boolean
-        Dim module_Renamed As Integer, section As Integer, general As Integer, specific As Integer
+        Dim moduleNumber As Integer, section As Integer, general As Integer, specific As Integer
         Using SQL As New SqlDataAccessLayer
             SQL.CreateConnection(DatabaseHelper.GetConnectionString)
             SQL.Query = "G_UserGroupLimits_GetInfoListDetail_ByUserGroupTID"
@@ -59,12 +59,12 @@ Public Class Security
                     For i As Integer = 0 To dtLimits.Rows.Count - 1
                         ' Each column must come back as a non-null Integer, or DirectCast throws
                         ' InvalidCastException.
-                        module_Renamed = DirectCast(dtLimits.Rows(i)("Module"), Integer)
+                        moduleNumber = DirectCast(dtLimits.Rows(i)("Module"), Integer)
                         section = DirectCast(dtLimits.Rows(i)("Section"), Integer)
                         general = DirectCast(dtLimits.Rows(i)("General"), Integer)
                         specific = DirectCast(dtLimits.Rows(i)("Specific"), Integer)
 
-                        If module_Renamed = 30 AndAlso section = 10 AndAlso general = 46 And specific = 0 Then
+                        If moduleNumber = 30 AndAlso section = 10 AndAlso general = 46 And specific = 0 Then
                             Return False
                         End If
                     Next
