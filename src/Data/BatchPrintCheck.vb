@@ -174,7 +174,7 @@ Public NotInheritable Class BatchPrintCheck
     Try
       ' PersonID is the decryption key. On failure, the routing number and the passed record's
       ' Data1 are both cleared.
-      Me.RoutingNumber = ExtraData.Decrypt(exData.Data1, Me.PersonID).ToString
+      Me.RoutingNumber = ExtraData.Decrypt(exData.Data1, Me.PersonID)
     Catch ex As Exception
       Me.RoutingNumber = ""
       exData.Data1 = ""

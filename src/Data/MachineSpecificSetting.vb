@@ -280,7 +280,7 @@ Public NotInheritable Class MachineSpecificSetting
         If (_UniqueIdentifier = String.Empty) Then
             If (Environment.GetCommandLineArgs.Length > 1) Then
                 ' Spaces are removed too, so the argument "Front Desk 2" becomes "frontdesk2".
-                _UniqueIdentifier = Environment.GetCommandLineArgs(1).ToString.Trim.ToLower
+                _UniqueIdentifier = Environment.GetCommandLineArgs(1).Trim.ToLower
                 _UniqueIdentifier = _UniqueIdentifier.Replace(" ", String.Empty)
             Else
                 If (SystemInformation.TerminalServerSession) Then
