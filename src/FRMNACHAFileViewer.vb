@@ -272,9 +272,8 @@ Public Class FRMNACHAFileViewer
         End Try
     End Sub
     Private Sub DESettlementDate_DrawItem(sender As Object, e As DevExpress.XtraEditors.Calendar.CustomDrawDayNumberCellEventArgs) Handles DESettlementDate.DrawItem
-        ' DayOfWeek 0 is Sunday. Weekend cells are marked handled, so their default drawing is
-        ' skipped.
-        If e.Date.DayOfWeek = DayOfWeek.Saturday OrElse e.Date.DayOfWeek = 0 Then
+        ' Weekend cells are marked handled, so their default drawing is skipped.
+        If e.Date.DayOfWeek = DayOfWeek.Saturday OrElse e.Date.DayOfWeek = DayOfWeek.Sunday Then
             e.Handled = True
         End If
     End Sub
@@ -282,8 +281,8 @@ Public Class FRMNACHAFileViewer
         BtnSave.Enabled = True
     End Sub
     Private Sub DESettlementDate_EditValueChanging(sender As Object, e As DevExpress.XtraEditors.Controls.ChangingEventArgs) Handles DESettlementDate.EditValueChanging
-        ' Weekend dates are refused before the value changes; 0 is Sunday.
-        If CType(e.NewValue, Date).DayOfWeek = DayOfWeek.Saturday OrElse CType(e.NewValue, Date).DayOfWeek = 0 Then
+        ' Weekend dates are refused before the value changes.
+        If CType(e.NewValue, Date).DayOfWeek = DayOfWeek.Saturday OrElse CType(e.NewValue, Date).DayOfWeek = DayOfWeek.Sunday Then
             XtraMessageBox.Show("Settlement day cannot be on a Saturday or Sunday.  Please select a different settlement date.", "Invalid Date Selection", MessageBoxButtons.OK, MessageBoxIcon.Error)
             e.Cancel = True
             Exit Sub
