@@ -566,7 +566,7 @@ Public Class FrmCreateACHFile
                 ' New records take ExtraID from DELAY, RecordType 3 and SchoolId -1. The same
                 ' pattern repeats for each key below.
                 eData.ExtraID = DELAY
-                eData.RecordType = 3
+                eData.RecordType = SharedObjects.RecType.General
                 eData.KeyValue = "Batch_" & _bank.CompanyIDNumber
                 eData.Data1 = TEBatchNumber.Text.Trim()
                 eData.Data2 = " "
@@ -582,7 +582,7 @@ Public Class FrmCreateACHFile
                 Dim eData As New ExtraData()
 
                 eData.ExtraID = DELAY
-                eData.RecordType = 3
+                eData.RecordType = SharedObjects.RecType.General
                 eData.KeyValue = _bank.GLKeyNumber & "NextCheckNumber"
                 eData.Data1 = TECheckNumber.Text.Trim()
                 eData.Data2 = " "
@@ -598,7 +598,7 @@ Public Class FrmCreateACHFile
                 Dim eData As New ExtraData()
 
                 eData.ExtraID = DELAY
-                eData.RecordType = 3
+                eData.RecordType = SharedObjects.RecType.General
                 eData.KeyValue = "Folder"
                 eData.Data1 = TEFolder.Text.Trim()
                 eData.Data2 = " "
@@ -624,7 +624,7 @@ Public Class FrmCreateACHFile
                 Dim eData As New ExtraData()
 
                 eData.ExtraID = DELAY
-                eData.RecordType = 3
+                eData.RecordType = SharedObjects.RecType.General
                 eData.KeyValue = "FMI_" & _bank.CompanyIDNumber
 
                 With eData

@@ -156,7 +156,7 @@ Public Class FrmEmployeeAccountSetup
                 employeeExtraData.ExtraID = 200
                 employeeExtraData.KeyValue = employeeBatchPrintCheck.PersonID
                 employeeExtraData.SchoolId = -1
-                employeeExtraData.RecordType = 2
+                employeeExtraData.RecordType = SharedObjects.RecType.EmployeeData
                 employeeExtraData.Data1 = ExtraData.Encrypt(employeeBatchPrintCheck.RoutingNumber, employeeBatchPrintCheck.PersonID)
                 employeeExtraData.Data2 = employeeBatchPrintCheck.CodeData2
                 employeeExtraData.Save()
