@@ -39,8 +39,7 @@ Public Class FrmCreateACHFile
 
 
     ''' <summary>
-    ''' Milliseconds each progress stage blocks the UI thread. UpdateExtraData also uses this value
-    ''' as the ExtraID of new records, so changing it changes those IDs.
+    ''' Milliseconds each progress stage blocks the UI thread.
     ''' </summary>
     Private Const DELAY As Integer = 200
     ''' <summary>
@@ -563,9 +562,9 @@ Public Class FrmCreateACHFile
             Else
                 Dim eData As New ExtraData()
 
-                ' New records take ExtraID from DELAY, RecordType 3 and SchoolId -1. The same
+                ' New records take ExtraID 200, RecordType 3 and SchoolId -1. The same
                 ' pattern repeats for each key below.
-                eData.ExtraID = DELAY
+                eData.ExtraID = 200
                 eData.RecordType = SharedObjects.RecType.General
                 eData.KeyValue = "Batch_" & _bank.CompanyIDNumber
                 eData.Data1 = TEBatchNumber.Text.Trim()
@@ -581,7 +580,7 @@ Public Class FrmCreateACHFile
             Else
                 Dim eData As New ExtraData()
 
-                eData.ExtraID = DELAY
+                eData.ExtraID = 200
                 eData.RecordType = SharedObjects.RecType.General
                 eData.KeyValue = _bank.GLKeyNumber & "NextCheckNumber"
                 eData.Data1 = TECheckNumber.Text.Trim()
@@ -597,7 +596,7 @@ Public Class FrmCreateACHFile
             Else
                 Dim eData As New ExtraData()
 
-                eData.ExtraID = DELAY
+                eData.ExtraID = 200
                 eData.RecordType = SharedObjects.RecType.General
                 eData.KeyValue = "Folder"
                 eData.Data1 = TEFolder.Text.Trim()
@@ -623,7 +622,7 @@ Public Class FrmCreateACHFile
             Else
                 Dim eData As New ExtraData()
 
-                eData.ExtraID = DELAY
+                eData.ExtraID = 200
                 eData.RecordType = SharedObjects.RecType.General
                 eData.KeyValue = "FMI_" & _bank.CompanyIDNumber
 
