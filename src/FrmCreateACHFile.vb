@@ -679,12 +679,12 @@ Public Class FrmCreateACHFile
                 Dim confirmationMsg As String = $"Did {CStr(IIf(GridView1.RowCount = 1, " the check/stub", "all " & GridView1.RowCount & " of checks/stubs"))} print okay? {Environment.NewLine}{Environment.NewLine}Yes: Record print date for all checks.  Remove them from the list of checks available for Direct Deposit.{Environment.NewLine}{Environment.NewLine}No: Do not record print date for any checks.  Keep them on list of checks available for Direct Deposit"
                 Dim result As DialogResult = XtraMessageBox.Show(Me, confirmationMsg, "Print Confirmation", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
 
-                Dim cursorState As Boolean = False
+                Dim printConfirmed As Boolean = False
                 If result = DialogResult.Yes Then
                     '-----------------------------------------------------------------------
                     ' Recording successful printed checks
                     '-----------------------------------------------------------------------
-                    cursorState = True
+                    printConfirmed = True
                     Cursor = Cursors.WaitCursor
                     Application.DoEvents()
 
@@ -699,7 +699,7 @@ Public Class FrmCreateACHFile
                     TECheckNumber.Text = CStr(checkNumber)
                 End If
 
-                Return cursorState
+                Return printConfirmed
             End If
 
             Return False
