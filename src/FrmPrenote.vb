@@ -287,20 +287,20 @@ Public Class FrmPrenote
     ' ** method to test for emply result issue with PrintDate or error in Print dates
     Private Function IsNotValidatePrintAndPostDates() As String
         Try
-            Dim sb As String = ""
+            Dim results As String = ""
             For i As Integer = 0 To GridView1.DataRowCount - 1
                 Dim check As BatchPrintCheck = CType(GridView1.GetRow(i), BatchPrintCheck)
                 ' A row fails if its post date is after the settlement date or more than 365 days
                 ' before it.
-                If check.PostDate > DESettlementDate.DateTime Then sb &= "The Print Date cannot be before the Post Date:  " & check.PayableTo & " has Post Date of " & check.PostDate & Environment.NewLine
-                If DateDiff(DateInterval.Day, check.PostDate.Date, DESettlementDate.DateTime.Date) > 365 Then sb &= "The Print Date cannot be more than 365 days from Post Date:  " & check.PayableTo & " has Post Date of " & check.PostDate & Environment.NewLine
+                If check.PostDate > DESettlementDate.DateTime Then results &= "The Print Date cannot be before the Post Date:  " & check.PayableTo & " has Post Date of " & check.PostDate & Environment.NewLine
+                If DateDiff(DateInterval.Day, check.PostDate.Date, DESettlementDate.DateTime.Date) > 365 Then results &= "The Print Date cannot be more than 365 days from Post Date:  " & check.PayableTo & " has Post Date of " & check.PostDate & Environment.NewLine
             Next
-            If sb.Trim.Length > 0 Then
-                sb = "Unable to continue due to following issues:" & Environment.NewLine & sb & Environment.NewLine & Environment.NewLine &
+            If results.Trim.Length > 0 Then
+                results = "Unable to continue due to following issues:" & Environment.NewLine & results & Environment.NewLine & Environment.NewLine &
                "Please correct these issues in order to continue."
             End If
             ' An empty result means valid, which the caller checks with Trim.Length.
-            Return sb.Trim
+            Return results.Trim
         Catch ex As Exception
             Throw
         End Try
@@ -320,8 +320,8 @@ Public Class FrmPrenote
         _colHander = New CheckBoxColumnHandler(GridView1, colPrintCheck)
 
         For i As Integer = 0 To GridView1.Columns.Count - 1
-            Dim _NewFontBold As Font = GridView1.Columns(i).AppearanceHeader.Font
-            GridView1.Columns(i).AppearanceHeader.Font = New Font(_NewFontBold, FontStyle.Bold)
+            Dim currentFont As Font = GridView1.Columns(i).AppearanceHeader.Font
+            GridView1.Columns(i).AppearanceHeader.Font = New Font(currentFont, FontStyle.Bold)
         Next
         Dim types As New BindingList(Of AccountType)
         types.Add(New AccountType(0, "Checking"))
