@@ -197,8 +197,7 @@ Public Class FrmDirectDepositMain
         Try
             Dim cb As Support.BasicItem = DirectCast(LueCheckBook.SelectedItem, Support.BasicItem)
 
-            ' The checkbook key is passed as an Integer.
-            Using form As New FrmBankAccountSetup(CInt(cb.PrimaryKey.ToString), cb.ItemText)
+            Using form As New FrmBankAccountSetup(cb.PrimaryKey, cb.ItemText)
                 form.ShowDialog()
 
                 ' After setup closes, grid editing follows the account state. An account that is
