@@ -39,8 +39,7 @@ Public Class FrmCreateACHFile
 
 
     ''' <summary>
-    ''' Milliseconds each progress stage blocks the UI thread. UpdateExtraData also uses this value
-    ''' as the ExtraID of new records, so changing it changes those IDs.
+    ''' Milliseconds each progress stage blocks the UI thread.
     ''' </summary>
     Private Const DELAY As Integer = 200
     ''' <summary>
@@ -563,10 +562,10 @@ Public Class FrmCreateACHFile
             Else
                 Dim eData As New ExtraData()
 
-                ' New records take ExtraID from DELAY, RecordType 3 and SchoolId -1. The same
+                ' New records take ExtraID 200, RecordType 3 and SchoolId -1. The same
                 ' pattern repeats for each key below.
-                eData.ExtraID = DELAY
-                eData.RecordType = 3
+                eData.ExtraID = 200
+                eData.RecordType = SharedObjects.RecType.General
                 eData.KeyValue = "Batch_" & _bank.CompanyIDNumber
                 eData.Data1 = TEBatchNumber.Text.Trim()
                 eData.Data2 = " "
@@ -581,8 +580,8 @@ Public Class FrmCreateACHFile
             Else
                 Dim eData As New ExtraData()
 
-                eData.ExtraID = DELAY
-                eData.RecordType = 3
+                eData.ExtraID = 200
+                eData.RecordType = SharedObjects.RecType.General
                 eData.KeyValue = _bank.GLKeyNumber & "NextCheckNumber"
                 eData.Data1 = TECheckNumber.Text.Trim()
                 eData.Data2 = " "
@@ -597,8 +596,8 @@ Public Class FrmCreateACHFile
             Else
                 Dim eData As New ExtraData()
 
-                eData.ExtraID = DELAY
-                eData.RecordType = 3
+                eData.ExtraID = 200
+                eData.RecordType = SharedObjects.RecType.General
                 eData.KeyValue = "Folder"
                 eData.Data1 = TEFolder.Text.Trim()
                 eData.Data2 = " "
@@ -623,8 +622,8 @@ Public Class FrmCreateACHFile
             Else
                 Dim eData As New ExtraData()
 
-                eData.ExtraID = DELAY
-                eData.RecordType = 3
+                eData.ExtraID = 200
+                eData.RecordType = SharedObjects.RecType.General
                 eData.KeyValue = "FMI_" & _bank.CompanyIDNumber
 
                 With eData
@@ -680,12 +679,12 @@ Public Class FrmCreateACHFile
                 Dim confirmationMsg As String = $"Did {CStr(IIf(GridView1.RowCount = 1, " the check/stub", "all " & GridView1.RowCount & " of checks/stubs"))} print okay? {Environment.NewLine}{Environment.NewLine}Yes: Record print date for all checks.  Remove them from the list of checks available for Direct Deposit.{Environment.NewLine}{Environment.NewLine}No: Do not record print date for any checks.  Keep them on list of checks available for Direct Deposit"
                 Dim result As DialogResult = XtraMessageBox.Show(Me, confirmationMsg, "Print Confirmation", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
 
-                Dim cursorState As Boolean = False
+                Dim printConfirmed As Boolean = False
                 If result = DialogResult.Yes Then
                     '-----------------------------------------------------------------------
                     ' Recording successful printed checks
                     '-----------------------------------------------------------------------
-                    cursorState = True
+                    printConfirmed = True
                     Cursor = Cursors.WaitCursor
                     Application.DoEvents()
 
@@ -700,7 +699,7 @@ Public Class FrmCreateACHFile
                     TECheckNumber.Text = CStr(checkNumber)
                 End If
 
-                Return cursorState
+                Return printConfirmed
             End If
 
             Return False
