@@ -564,7 +564,7 @@ Public Class FrmCreateACHFile
 
                 ' New records take ExtraID 200, RecordType 3 and SchoolId -1. The same
                 ' pattern repeats for each key below.
-                eData.ExtraID = 200
+                eData.ExtraID = Support.Constants.EXTRA_ID
                 eData.RecordType = SharedObjects.RecType.General
                 eData.KeyValue = "Batch_" & _bank.CompanyIDNumber
                 eData.Data1 = TEBatchNumber.Text.Trim()
@@ -580,7 +580,7 @@ Public Class FrmCreateACHFile
             Else
                 Dim eData As New ExtraData()
 
-                eData.ExtraID = 200
+                eData.ExtraID = Support.Constants.EXTRA_ID
                 eData.RecordType = SharedObjects.RecType.General
                 eData.KeyValue = _bank.GLKeyNumber & "NextCheckNumber"
                 eData.Data1 = TECheckNumber.Text.Trim()
@@ -596,7 +596,7 @@ Public Class FrmCreateACHFile
             Else
                 Dim eData As New ExtraData()
 
-                eData.ExtraID = 200
+                eData.ExtraID = Support.Constants.EXTRA_ID
                 eData.RecordType = SharedObjects.RecType.General
                 eData.KeyValue = "Folder"
                 eData.Data1 = TEFolder.Text.Trim()
@@ -622,7 +622,7 @@ Public Class FrmCreateACHFile
             Else
                 Dim eData As New ExtraData()
 
-                eData.ExtraID = 200
+                eData.ExtraID = Support.Constants.EXTRA_ID
                 eData.RecordType = SharedObjects.RecType.General
                 eData.KeyValue = "FMI_" & _bank.CompanyIDNumber
 

@@ -153,7 +153,7 @@ Public Class FrmEmployeeAccountSetup
                 employeeExtraData.Save()
             Else
                 Dim employeeExtraData As ExtraData = New ExtraData
-                employeeExtraData.ExtraID = 200
+                employeeExtraData.ExtraID = Support.Constants.EXTRA_ID
                 employeeExtraData.KeyValue = employeeBatchPrintCheck.PersonID
                 employeeExtraData.SchoolId = -1
                 employeeExtraData.RecordType = SharedObjects.RecType.EmployeeData
