@@ -140,7 +140,7 @@ Public NotInheritable Class BatchPrintCheck
   End Function
 
   Public Sub ParseData2(exData As ExtraData)
-    Dim values As String() = Split(exData.Data2, ChrW(30))
+    Dim values As String() = Split(exData.Data2, Support.Constants.char30)
     ' Six fields split by ChrW(30), in CodeData2's order. Any other count clears every field.
     ' Field 5 must be numeric.
     If values.Length = 6 Then
@@ -164,7 +164,7 @@ Public NotInheritable Class BatchPrintCheck
 
   Public Function CodeData2() As String
     Return String.Format("{0}{1}{2}{1}{3}{1}{4}{1}{5}{1}{6}",
-                         Me.AccountNumberHidden.Trim, ChrW(30), Me.NameOnBankAccount.Trim,
+                         Me.AccountNumberHidden.Trim, Support.Constants.char30, Me.NameOnBankAccount.Trim,
                          Me.BankName.Trim, Me.AccountHolderPhone.Trim, Me.IndividualIdentification.Trim, Me.AccountType.ToString)
   End Function
 

@@ -51,7 +51,7 @@ Public Class EmployeeListItem
     ''' touched here.
     ''' </summary>
     Public Sub ParseData(exData As ExtraData)
-        Dim values() As String = Split(exData.Data2, ChrW(30))
+        Dim values() As String = Split(exData.Data2, Support.Constants.char30)
         If values.Length = 6 Then
             Me.AccountNumber = values(0).Trim
             Me.NameOnBankAccount = values(1).Trim
