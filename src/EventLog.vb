@@ -106,8 +106,7 @@ Public NotInheritable Class EventLog
         ' The Security type requires SecuritySuccess or SecurityFailure, and those two severities
         ' are refused for any other type.
         If logType = EventLogType.Security Then
-            If logSeverity = EventLogSeverity.SecuritySuccess OrElse logSeverity = EventLogSeverity.SecurityFailure Then
-            Else
+            If logSeverity <> EventLogSeverity.SecuritySuccess AndAlso logSeverity <> EventLogSeverity.SecurityFailure Then
                 Throw New ArgumentException("Invalid log severity for specified log type.")
             End If
         Else
