@@ -110,7 +110,7 @@ Public NotInheritable Class BatchPrintCheck
   Private Function IsPostDateWithinOneYear() As Boolean
     Try
       ' Exactly 365 days still passes. Future dates give a negative difference and also pass.
-      If DateAndTime.DateDiff(DateInterval.Day, Me.PostDate.Date, Now.Date) > 365 Then
+      If DateDiff(DateInterval.Day, Me.PostDate.Date, Now.Date) > 365 Then
         Return False
       End If
       Return True
