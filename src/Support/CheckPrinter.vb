@@ -922,62 +922,62 @@ Namespace Support
         ''' </summary>
         Public Shared Function NumberToText(inputNumber As Decimal) As String
             'Returns inputNumber as Text in form "*** One Hundred Five and 19/100 Dollars ***"
-            Dim tmpString As String = String.Empty
-            Dim tmpDecString As String = String.Empty
+            Dim words As String = String.Empty
+            Dim amountText As String = String.Empty
             Dim Counter As Integer
             Dim Remainder As Integer
             ' The bound keeps the integer part within the nine digits of the pattern used below.
             If Convert.ToDouble(inputNumber) <= 999999999.99 Then
-                tmpDecString = inputNumber
-                If Not tmpDecString.Contains(".") Then tmpDecString = tmpDecString & ".00"
+                amountText = inputNumber
+                If Not amountText.Contains(".") Then amountText = amountText & ".00"
                 ' Extra decimals are cut, not rounded: 12.349 becomes 12.34.
-                While tmpDecString.Length - tmpDecString.IndexOf(".") > 3
-                    tmpDecString = tmpDecString.Substring(0, tmpDecString.Length - 1)
+                While amountText.Length - amountText.IndexOf(".") > 3
+                    amountText = amountText.Substring(0, amountText.Length - 1)
                 End While
-                inputNumber = CDec(tmpDecString)
+                inputNumber = CDec(amountText)
                 ' Nine integer digits are fixed: 1234567.89 becomes "001234567.89". Characters 0
                 ' to 8 are the three groups, 9 is the point, and 10 to 11 are the cents.
-                tmpDecString = inputNumber.ToString("000000000.00")
+                amountText = inputNumber.ToString("000000000.00")
                 For Counter = 1 To 7 Step 3
                     ' The three-character group converts to an integer, so "234" becomes 234.
-                    Remainder = tmpDecString.Substring(Counter - 1, 3)
+                    Remainder = amountText.Substring(Counter - 1, 3)
                     If Remainder > 0 Then
                         'Find the largest digit in the next set of three
                         If Remainder > 99 Then
-                            tmpString = tmpString & Choose((Remainder \ 100), "One", "Two", "Three", "Four", "Five", "Six", "Seven", "Eight", "Nine") & " Hundred "
+                            words = words & Choose((Remainder \ 100), "One", "Two", "Three", "Four", "Five", "Six", "Seven", "Eight", "Nine") & " Hundred "
                             Remainder = Remainder - (Remainder \ 100 * 100)
                         End If
                         Select Case Remainder
                             Case 1 To 9
                                 'Units
-                                tmpString = tmpString & Choose(Remainder, "One", "Two", "Three", "Four", "Five", "Six", "Seven", "Eight", "Nine")
+                                words = words & Choose(Remainder, "One", "Two", "Three", "Four", "Five", "Six", "Seven", "Eight", "Nine")
                             Case 10 To 19
                                 'Teens
-                                tmpString = tmpString & Choose(Remainder - 9, "Ten", "Eleven", "Twelve", "Thirteen", "Fourteen", "Fifteen", "Sixteen", "Seventeen", "Eighteen", "Nineteen")
+                                words = words & Choose(Remainder - 9, "Ten", "Eleven", "Twelve", "Thirteen", "Fourteen", "Fifteen", "Sixteen", "Seventeen", "Eighteen", "Nineteen")
                             Case 20 To 99
                                 'Tens
-                                tmpString = tmpString & Choose((Remainder \ 10), "", "Twenty", "Thirty", "Forty", "Fifty", "Sixty", "Seventy", "Eighty", "Ninety")
+                                words = words & Choose((Remainder \ 10), "", "Twenty", "Thirty", "Forty", "Fifty", "Sixty", "Seventy", "Eighty", "Ninety")
                                 ' Remainder mod 10 plus 1 picks the unit word. Entry 1 is empty,
                                 ' so 40 gives "Forty" and 45 gives "Forty Five".
-                                tmpString = tmpString & Choose((Remainder - ((Remainder \ 10) * 10)) + 1, "", " One", " Two", " Three", " Four", " Five", " Six", " Seven", " Eight", " Nine")
+                                words = words & Choose((Remainder - ((Remainder \ 10) * 10)) + 1, "", " One", " Two", " Three", " Four", " Five", " Six", " Seven", " Eight", " Nine")
                         End Select
                         Select Case Counter
                             Case 1
-                                tmpString = tmpString & " Million "
+                                words = words & " Million "
                             Case 4
-                                tmpString = tmpString & " Thousand "
+                                words = words & " Thousand "
                         End Select
                     End If
                 Next
                 ' An all-zero integer part produces no group words, so "Zero" stands in.
-                If (tmpDecString.Substring(0, 9) = "000000000") Then
-                    tmpString = "Zero"
+                If (amountText.Substring(0, 9) = "000000000") Then
+                    words = "Zero"
                 End If
-                tmpDecString = String.Format("*** {0} and {1}/100 Dollars ***", tmpString, tmpDecString.Substring(10, 2))
+                amountText = String.Format("*** {0} and {1}/100 Dollars ***", words, amountText.Substring(10, 2))
                 ' Group words leave doubled spaces, such as "One Hundred  Million". This single
                 ' pass collapses them, since no run longer than two arises.
-                tmpDecString = tmpDecString.Replace("  ", " ")
-                Return tmpDecString
+                amountText = amountText.Replace("  ", " ")
+                Return amountText
             Else
                 Return "Error"
             End If
