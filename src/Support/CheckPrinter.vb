@@ -543,68 +543,68 @@ Namespace Support
                     format.Alignment = StringAlignment.Near
                     format.LineAlignment = StringAlignment.Center
 
-                    Dim RectF As Rectangle = New Rectangle(_LeftOrigin + 550, ystart + 500, 3025, 250)
+                    Dim cellRect As Rectangle = New Rectangle(_LeftOrigin + 550, ystart + 500, 3025, 250)
                     Dim s As String = _ChkPR.PayTo
                     ' GetFontSize returns a smaller font when the text does not fit the 250 high
                     ' cell.
-                    PrintText(g, s, GetFontSize(g, fnt, s, RectF), blackBrush, RectF, format, True)
+                    PrintText(g, s, GetFontSize(g, fnt, s, cellRect), blackBrush, cellRect, format, True)
 
                     format.Alignment = StringAlignment.Center
                     'employee SSN
                     If ShowSSN() Then
-                        RectF = New Rectangle(_LeftOrigin + 3575, ystart + 500, 1115, 250)
+                        cellRect = New Rectangle(_LeftOrigin + 3575, ystart + 500, 1115, 250)
                         s = _ChkPR.EmployeeSSN
-                        PrintText(g, s, GetFontSize(g, fnt, s, RectF), blackBrush, RectF, format, True)
+                        PrintText(g, s, GetFontSize(g, fnt, s, cellRect), blackBrush, cellRect, format, True)
                     End If
-                    RectF = New Rectangle(_LeftOrigin + 4690, ystart + 500, 1115, 250)
+                    cellRect = New Rectangle(_LeftOrigin + 4690, ystart + 500, 1115, 250)
                     s = _ChkPR.PrintDate.ToShortDateString
-                    PrintText(g, s, GetFontSize(g, fnt, s, RectF), blackBrush, RectF, format, True)
+                    PrintText(g, s, GetFontSize(g, fnt, s, cellRect), blackBrush, cellRect, format, True)
 
-                    RectF = New Rectangle(_LeftOrigin + 5805, ystart + 500, 2187, 250)
+                    cellRect = New Rectangle(_LeftOrigin + 5805, ystart + 500, 2187, 250)
                     s = String.Format("{0} through {1}", _ChkPR.PayPeriodStart.ToShortDateString, _ChkPR.PayPeriodEnd.ToShortDateString)
-                    PrintText(g, s, GetFontSize(g, fnt, s, RectF), blackBrush, RectF, format, True)
+                    PrintText(g, s, GetFontSize(g, fnt, s, cellRect), blackBrush, cellRect, format, True)
 
-                    RectF = New Rectangle(_LeftOrigin + 500, ystart + 2750, 1187, 250)
+                    cellRect = New Rectangle(_LeftOrigin + 500, ystart + 2750, 1187, 250)
                     ' The "n" format adds group separators, so 1234.5 prints as 1,234.50 under
                     ' en-US.
                     s = _ChkPR.PaycheckGross.ToString("n")
-                    PrintText(g, s, GetFontSize(g, fnt, s, RectF), blackBrush, RectF, format, True)
+                    PrintText(g, s, GetFontSize(g, fnt, s, cellRect), blackBrush, cellRect, format, True)
 
-                    RectF = New Rectangle(_LeftOrigin + 500, ystart + 3157, 1187, 250)
+                    cellRect = New Rectangle(_LeftOrigin + 500, ystart + 3157, 1187, 250)
                     s = Decimal.Parse(_ChkPR.YTDGross).ToString("n") ' have to make sure the string is a decimal first
-                    PrintText(g, s, GetFontSize(g, fnt, s, RectF), blackBrush, RectF, format, True)
+                    PrintText(g, s, GetFontSize(g, fnt, s, cellRect), blackBrush, cellRect, format, True)
 
-                    RectF = New Rectangle(_LeftOrigin + 1687, ystart + 2750, 1187, 250)
+                    cellRect = New Rectangle(_LeftOrigin + 1687, ystart + 2750, 1187, 250)
                     s = _ChkPR.Total.ToString("n")
-                    PrintText(g, s, GetFontSize(g, fnt, s, RectF), blackBrush, RectF, format, True)
+                    PrintText(g, s, GetFontSize(g, fnt, s, cellRect), blackBrush, cellRect, format, True)
 
-                    RectF = New Rectangle(_LeftOrigin + 1687, ystart + 3157, 1187, 250)
+                    cellRect = New Rectangle(_LeftOrigin + 1687, ystart + 3157, 1187, 250)
                     s = _ChkPR.CheckNumber
-                    PrintText(g, s, GetFontSize(g, fnt, s, RectF), blackBrush, RectF, format, True)
+                    PrintText(g, s, GetFontSize(g, fnt, s, cellRect), blackBrush, cellRect, format, True)
                     'EIC Payment
-                    RectF = New Rectangle(_LeftOrigin + 2874, ystart + 2750, 1187, 250)
+                    cellRect = New Rectangle(_LeftOrigin + 2874, ystart + 2750, 1187, 250)
                     If _ChkPR.EIC IsNot Nothing Then
                         Dim eicPayment = Decimal.Parse(_ChkPR.EIC)
                         If (eicPayment <> 0) Then
-                            PrintText(g, eicPayment.ToString("n"), GetFontSize(g, fnt, eicPayment.ToString("n"), RectF), blackBrush, RectF, format, True)
+                            PrintText(g, eicPayment.ToString("n"), GetFontSize(g, fnt, eicPayment.ToString("n"), cellRect), blackBrush, cellRect, format, True)
                         End If
                     End If
                     'YTD EIC
-                    RectF = New Rectangle(_LeftOrigin + 2874, ystart + 3157, 1187, 250)
+                    cellRect = New Rectangle(_LeftOrigin + 2874, ystart + 3157, 1187, 250)
                     If _ChkPR.YTDEIC IsNot Nothing Then
-                        Dim eipYTD = Decimal.Parse(_ChkPR.YTDEIC)
-                        If (eipYTD <> 0) Then
-                            PrintText(g, eipYTD.ToString("n"), GetFontSize(g, fnt, eipYTD.ToString("n"), RectF), blackBrush, RectF, format, True)
+                        Dim eicYTD = Decimal.Parse(_ChkPR.YTDEIC)
+                        If (eicYTD <> 0) Then
+                            PrintText(g, eicYTD.ToString("n"), GetFontSize(g, fnt, eicYTD.ToString("n"), cellRect), blackBrush, cellRect, format, True)
                         End If
                     End If
 
-                    RectF = New Rectangle(_LeftOrigin + 4061, ystart + 2750, 1187, 250)
+                    cellRect = New Rectangle(_LeftOrigin + 4061, ystart + 2750, 1187, 250)
                     s = _ChkPR.CurrentAdvance.ToString("n")
-                    PrintText(g, s, GetFontSize(g, fnt, s, RectF), blackBrush, RectF, format, True)
+                    PrintText(g, s, GetFontSize(g, fnt, s, cellRect), blackBrush, cellRect, format, True)
 
-                    RectF = New Rectangle(_LeftOrigin + 4061, ystart + 3157, 1187, 250)
+                    cellRect = New Rectangle(_LeftOrigin + 4061, ystart + 3157, 1187, 250)
                     s = _ChkPR.OutstandingAdvance.ToString("n")
-                    PrintText(g, s, GetFontSize(g, fnt, s, RectF), blackBrush, RectF, format, True)
+                    PrintText(g, s, GetFontSize(g, fnt, s, cellRect), blackBrush, cellRect, format, True)
 
                     '-------------------------------------------------------------
 
@@ -714,12 +714,12 @@ Namespace Support
                         End If
                     End If
                     'recheck to see if font changed in 1 to 5 merged cells for all strings
-                    Dim tmpFont1 As Font = GetFontSize(g, fnt, blurb5.Trim, labelrect5)
+                    Dim columnFont As Font = GetFontSize(g, fnt, blurb5.Trim, labelrect5)
 
                     ' All names stacked line by line are measured against the whole 2025 by 1625
                     ' column. A long list therefore also shrinks the font to fit vertically.
-                    If tmpFont1.Size < fnt.Size Then
-                        fnt = New Font(fnt.Name, tmpFont1.Size)
+                    If columnFont.Size < fnt.Size Then
+                        fnt = New Font(fnt.Name, columnFont.Size)
                     End If
                     Dim labelrect6 As Rectangle = New Rectangle(_LeftOrigin + 5313, ystart + 950, 1125, 156)
                     Dim labelrect7 As Rectangle = New Rectangle(_LeftOrigin + 6563, ystart + 950, 625, 156)
@@ -775,9 +775,9 @@ Namespace Support
                     End If
                     'recheck to see if font changed in 1 to 5 merged cells for all strings
 
-                    tmpFont1 = GetFontSize(g, withFnt, blurb5.Trim, labelrect5)
-                    If tmpFont1.Size < withFnt.Size Then
-                        withFnt = New Font(fnt.Name, tmpFont1.Size)
+                    columnFont = GetFontSize(g, withFnt, blurb5.Trim, labelrect5)
+                    If columnFont.Size < withFnt.Size Then
+                        withFnt = New Font(fnt.Name, columnFont.Size)
                     End If
 
                     ' ------------- Benefits
@@ -820,9 +820,9 @@ Namespace Support
                         Next
                     End If
                     'recheck to see if fontsize changed in 1 to 3 cells, and then check again in 4 cells for 4 columns
-                    tmpFont1 = GetFontSize(g, benFnt, blurb5.Trim, labelrect5)
-                    If tmpFont1.Size < benFnt.Size Then
-                        benFnt = New Font(fnt.Name, tmpFont1.Size)
+                    columnFont = GetFontSize(g, benFnt, blurb5.Trim, labelrect5)
+                    If columnFont.Size < benFnt.Size Then
+                        benFnt = New Font(fnt.Name, columnFont.Size)
                     End If
                     '-------------------------------------------------------------
                     'print the values here ONLY if there are values
