@@ -257,12 +257,12 @@ Namespace Support
             ' thousandths. Style 0 puts the deposit notice in the middle panel and style 1 puts it
             ' on top. Any other value leaves all three starts at 0.
             Select Case _CheckPrintDesignerSettings.CheckPrintingStyle
-                Case 0
+                Case CheckPrintingStyle.Stub_CHECK_Stub
                     ' Stub - check - stub
                     ypos4FirstStub = 0
                     yStartFirstCheck = CInt(3.5 * 1000)
                     ypos4SecodStub = CInt(7 * 1000)
-                Case 1
+                Case CheckPrintingStyle.CHECK_Stub_Stub
                     ' Check - stub - stub
                     yStartFirstCheck = 0
                     ypos4FirstStub = CInt(3.5 * 1000)
