@@ -133,11 +133,11 @@ Namespace Support
 
             Dim balances As List(Of BalanceDetails) = EmployeeBenefitEarnedCollection.LoadBalances(pSummary.PayPeriodStartDate, pSummary.PayPeriodEndDate, pSummary.EmployeeSchoolId, True)
 
-            For Each temp As BalanceDetails In balances
+            For Each balance As BalanceDetails In balances
 
                 ' Pay code and balance joined by char30, with the balance to two decimals, so 1.5
                 ' prints as "1.50".
-                BenefitCollection.Add(String.Format("{1}{0}{2}", Constants.char30, temp.PayCode, temp.Balance.ToString("0.00")))
+                BenefitCollection.Add(String.Format("{1}{0}{2}", Constants.char30, balance.PayCode, balance.Balance.ToString("0.00")))
 
             Next
 
@@ -149,7 +149,7 @@ Namespace Support
             Dim amount As String
             Dim ytdString As String
 
-            Dim temp As New SortedDictionary(Of Integer, PayCheckWithholding)
+            Dim withholdingsBySortOrder As New SortedDictionary(Of Integer, PayCheckWithholding)
 
             ' Withholdings print in SortOrder order, and a taken key is bumped by 100 until it is
             ' free. Orders 10, 10, 110 become keys 10, 110, 210, so the second 10 prints before
@@ -157,13 +157,13 @@ Namespace Support
             Dim sortOrder As Integer
             For Each pWithholding As PayCheckWithholding In pSummary.PaycheckWithholdingCollection
                 sortOrder = pWithholding.SortOrder
-                Do While temp.ContainsKey(sortOrder)
+                Do While withholdingsBySortOrder.ContainsKey(sortOrder)
                     sortOrder += 100
                 Loop
-                temp.Add(sortOrder, pWithholding)
+                withholdingsBySortOrder.Add(sortOrder, pWithholding)
             Next
 
-            For Each kvp As KeyValuePair(Of Integer, PayCheckWithholding) In temp
+            For Each kvp As KeyValuePair(Of Integer, PayCheckWithholding) In withholdingsBySortOrder
                 Dim pWithholding = kvp.Value
                 ' EIC, matched ignoring case, stays off the withholding list and goes to EIC and
                 ' YTDEIC. If several such rows exist, the last in sort order wins.
@@ -187,8 +187,8 @@ Namespace Support
         ''' </summary>
         Private Function ProcessYTDRequest(ByVal withholdingGroupName As String, ByVal employeeSchoolID As Integer, ByVal postDate As Date) As String
 
-            Dim temp As String
-            Dim temp2 As Decimal = 0D
+            Dim ytdText As String
+            Dim ytdAmount As Decimal = 0D
 
             Try
 
@@ -198,15 +198,15 @@ Namespace Support
                     da.AddParameter("@WithholdingGroupName", withholdingGroupName)
                     da.AddParameter("@EmployeeSchoolID", employeeSchoolID)
                     da.AddParameter("@PostDate", postDate)
-                    temp2 = DirectCast(da.ExecuteScalar, Decimal)
+                    ytdAmount = DirectCast(da.ExecuteScalar, Decimal)
                 End Using
 
-                temp = temp2.ToString("#####0.00")
+                ytdText = ytdAmount.ToString("#####0.00")
             Catch ex As Exception
                 Throw New Exception(String.Format("ProcessYTDRequest: Error attempting to obtain YTD[{0}] value from database.", withholdingGroupName))
             End Try
 
-            Return temp
+            Return ytdText
 
         End Function
 
