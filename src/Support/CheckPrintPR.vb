@@ -238,8 +238,8 @@ Namespace Support
                 Dim pCodeName As String
                 Dim hours As String = String.Empty
                 Dim tRate As String = String.Empty
-                Dim tValue As String
-                Dim tDecimal As Decimal
+                Dim lineAmountText As String
+                Dim lineAmount As Decimal
 
                 If chkGross.Salary <> 0 Then
                     ' Salaried rows with hourly pay get a salary line and then separate hourly
@@ -249,10 +249,10 @@ Namespace Support
                         'Salary
                         'Create Salary Line
                         pCodeName = String.Format("Salary:{0}/{1}", GetPayCodeName(chkGross.PayCodeId), GetWorkAreaName(chkGross.WorkAreaId))
-                        tDecimal = chkGross.Salary
-                        tValue = tDecimal.ToString("0.00")
-                        PaycheckGross += tDecimal
-                        PayCheckGrossCollection.Add(String.Format("{1}{0}{2}{0}{3}{0}{4}", Constants.char30, pCodeName, hours, tRate, tValue))
+                        lineAmount = chkGross.Salary
+                        lineAmountText = lineAmount.ToString("0.00")
+                        PaycheckGross += lineAmount
+                        PayCheckGrossCollection.Add(String.Format("{1}{0}{2}{0}{3}{0}{4}", Constants.char30, pCodeName, hours, tRate, lineAmountText))
                         ' The hourly line sets these only for nonzero hours, so they must start
                         ' empty.
                         hours = String.Empty
@@ -266,10 +266,10 @@ Namespace Support
                         If chkGross.OTHours <> 0 Then tRate = String.Format("{0} at {1}", chkGross.OTHours, chkGross.OTRate.ToString("0.00"))
 
                         '   Total
-                        tDecimal = Math.Round(chkGross.STHours * chkGross.STRate, 2, MidpointRounding.AwayFromZero) + Math.Round(chkGross.OTHours * chkGross.OTRate, 2, MidpointRounding.AwayFromZero)
-                        tValue = tDecimal.ToString("0.00")
-                        PaycheckGross += tDecimal
-                        PayCheckGrossCollection.Add(String.Format("{1}{0}{2}{0}{3}{0}{4}", Constants.char30, pCodeName, hours, tRate, tValue))
+                        lineAmount = Math.Round(chkGross.STHours * chkGross.STRate, 2, MidpointRounding.AwayFromZero) + Math.Round(chkGross.OTHours * chkGross.OTRate, 2, MidpointRounding.AwayFromZero)
+                        lineAmountText = lineAmount.ToString("0.00")
+                        PaycheckGross += lineAmount
+                        PayCheckGrossCollection.Add(String.Format("{1}{0}{2}{0}{3}{0}{4}", Constants.char30, pCodeName, hours, tRate, lineAmountText))
 
                         ' Other pay gets its own line, with its text in the third field and the
                         ' second field left empty.
@@ -277,10 +277,10 @@ Namespace Support
                             pCodeName = String.Format("{0}/{1}", GetPayCodeName(chkGross.PayCodeId), GetWorkAreaName(chkGross.WorkAreaId))
                             hours = String.Empty
                             tRate = String.Format("{0} at {1}", chkGross.OPHours, chkGross.OPRate.ToString("0.00"))
-                            tDecimal = Math.Round(chkGross.OPHours * chkGross.OPRate, 2, MidpointRounding.AwayFromZero)
-                            tValue = tDecimal.ToString("0.00")
-                            PaycheckGross += tDecimal
-                            PayCheckGrossCollection.Add(String.Format("{1}{0}{2}{0}{3}{0}{4}", Constants.char30, pCodeName, hours, tRate, tValue))
+                            lineAmount = Math.Round(chkGross.OPHours * chkGross.OPRate, 2, MidpointRounding.AwayFromZero)
+                            lineAmountText = lineAmount.ToString("0.00")
+                            PaycheckGross += lineAmount
+                            PayCheckGrossCollection.Add(String.Format("{1}{0}{2}{0}{3}{0}{4}", Constants.char30, pCodeName, hours, tRate, lineAmountText))
                         End If
                     Else
                         '========================================================================
@@ -293,10 +293,10 @@ Namespace Support
 
                         If chkGross.OTHours.Equals(0D) = False Then tRate = String.Format("{0} Hrs", chkGross.OTHours)
 
-                        tDecimal = chkGross.Salary
-                        tValue = tDecimal.ToString("0.00")
-                        PaycheckGross += tDecimal
-                        PayCheckGrossCollection.Add(String.Format("{1}{0}{2}{0}{3}{0}{4}", Constants.char30, pCodeName, hours, tRate, tValue))
+                        lineAmount = chkGross.Salary
+                        lineAmountText = lineAmount.ToString("0.00")
+                        PaycheckGross += lineAmount
+                        PayCheckGrossCollection.Add(String.Format("{1}{0}{2}{0}{3}{0}{4}", Constants.char30, pCodeName, hours, tRate, lineAmountText))
                     End If
                 Else
 
@@ -309,19 +309,19 @@ Namespace Support
                     If chkGross.OTHours.Equals(0D) = False Then tRate = String.Format("{0} at {1}", chkGross.OTHours, chkGross.OTRate.ToString("0.00"))
 
                     '   Total
-                    tDecimal = Math.Round(chkGross.STHours * chkGross.STRate, 2, MidpointRounding.AwayFromZero) + Math.Round(chkGross.OTHours * chkGross.OTRate, 2, MidpointRounding.AwayFromZero) + chkGross.Salary
-                    tValue = tDecimal.ToString("0.00")
-                    PaycheckGross += tDecimal
-                    PayCheckGrossCollection.Add(String.Format("{1}{0}{2}{0}{3}{0}{4}", Constants.char30, pCodeName, hours, tRate, tValue))
+                    lineAmount = Math.Round(chkGross.STHours * chkGross.STRate, 2, MidpointRounding.AwayFromZero) + Math.Round(chkGross.OTHours * chkGross.OTRate, 2, MidpointRounding.AwayFromZero) + chkGross.Salary
+                    lineAmountText = lineAmount.ToString("0.00")
+                    PaycheckGross += lineAmount
+                    PayCheckGrossCollection.Add(String.Format("{1}{0}{2}{0}{3}{0}{4}", Constants.char30, pCodeName, hours, tRate, lineAmountText))
 
                     If chkGross.OPHours > 0 Then
                         pCodeName = String.Format("{0}/{1}", GetPayCodeName(chkGross.PayCodeId), GetWorkAreaName(chkGross.WorkAreaId))
                         hours = String.Empty
                         tRate = String.Format("{0} at {1}", chkGross.OPHours, chkGross.OPRate.ToString("0.00"))
-                        tDecimal = Math.Round(chkGross.OPHours * chkGross.OPRate, 2, MidpointRounding.AwayFromZero)
-                        tValue = tDecimal.ToString("0.00")
-                        PaycheckGross += tDecimal
-                        PayCheckGrossCollection.Add(String.Format("{1}{0}{2}{0}{3}{0}{4}", Constants.char30, pCodeName, hours, tRate, tValue))
+                        lineAmount = Math.Round(chkGross.OPHours * chkGross.OPRate, 2, MidpointRounding.AwayFromZero)
+                        lineAmountText = lineAmount.ToString("0.00")
+                        PaycheckGross += lineAmount
+                        PayCheckGrossCollection.Add(String.Format("{1}{0}{2}{0}{3}{0}{4}", Constants.char30, pCodeName, hours, tRate, lineAmountText))
                     End If
                     '========================================================================
 
