@@ -7,22 +7,22 @@ Public NotInheritable Class EnumHelper
     ''' matching field, so an empty string is returned.
     ''' </summary>
     Public Shared Function GetDescription(ByVal enumeration As Object) As String
-        Dim temp As String
+        Dim description As String
 
         Try
             Dim attributes As DescriptionAttribute() = DirectCast(enumeration.GetType().GetField(enumeration.ToString()).GetCustomAttributes(GetType(DescriptionAttribute), False), DescriptionAttribute())
 
             If attributes IsNot Nothing AndAlso attributes.Length > 0 Then
-                temp = attributes(0).Description
+                description = attributes(0).Description
             Else
-                temp = enumeration.ToString()
+                description = enumeration.ToString()
             End If
 
         Catch ex As Exception
-            temp = String.Empty
+            description = String.Empty
         End Try
 
-        Return temp
+        Return description
     End Function
 
     ''' <summary>
