@@ -54,18 +54,18 @@ Namespace Support.Base.Generics
     ''' </summary>
     ''' <returns>Boolean value of the editing state.</returns>
     ''' <remarks></remarks>
-    Private Function CheckReadOnly() As Boolean
+    Private Function IsEditable() As Boolean
 
-      Dim readOnlyState As Boolean
+      Dim editable As Boolean
 
       ' True here means the list may be edited. It is False whenever a sort or filter is applied.
       If _sorted OrElse _filtered Then
-        readOnlyState = False
+        editable = False
       Else
-        readOnlyState = True
+        editable = True
       End If
 
-      Return readOnlyState
+      Return editable
 
     End Function
 
@@ -75,7 +75,7 @@ Namespace Support.Base.Generics
       Get
         ' Reports False while a view is applied, even if the stored flag is True. The setter only
         ' changes the stored flag.
-        Return CheckReadOnly() And MyBase.AllowNew
+        Return IsEditable() And MyBase.AllowNew
       End Get
       Set(ByVal value As Boolean)
         MyBase.AllowNew = value
@@ -84,7 +84,7 @@ Namespace Support.Base.Generics
 
     Public Overloads Property AllowRemove() As Boolean Implements System.ComponentModel.IBindingList.AllowRemove
       Get
-        Return CheckReadOnly() And MyBase.AllowRemove
+        Return IsEditable() And MyBase.AllowRemove
       End Get
       Set(ByVal value As Boolean)
         MyBase.AllowRemove = value
