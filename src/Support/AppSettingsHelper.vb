@@ -11,8 +11,7 @@ Public NotInheritable Class AppSettingsHelper
     Public Shared Function GetConfigFileName() As String
         Dim assm As Assembly = Assembly.GetEntryAssembly()
         Dim assmName As AssemblyName = assm.GetName
-        Dim configFileName As String = assmName.Name & ".exe" & ".config"
-        Return configFileName
+        Return assmName.Name & ".exe" & ".config"
     End Function
     Public Shared Function OpenConfiguration() As Configuration
         Dim configFileName As String = GetConfigFileName()
