@@ -129,40 +129,40 @@ Namespace Support
                         _address = _address2
                     End If
                 End If
-                Dim sec As String = String.Empty
+                Dim cityLine As String = String.Empty
                 If _city <> String.Empty Then
-                    sec = _city
+                    cityLine = _city
                     ' The comma follows the city only when something comes after it, as in
                     ' "Springfield, 62701", so the line never ends in a bare comma.
                     If _region <> String.Empty OrElse _postalCode <> String.Empty Then
-                        sec &= ","
+                        cityLine &= ","
                     End If
                 End If
                 If _region <> String.Empty Then
-                    If sec <> String.Empty Then
-                        sec &= String.Format(" {0}", _region)
+                    If cityLine <> String.Empty Then
+                        cityLine &= String.Format(" {0}", _region)
                     Else
-                        sec = _region
+                        cityLine = _region
                     End If
                 End If
                 If _postalCode <> String.Empty Then
-                    If sec <> String.Empty Then
+                    If cityLine <> String.Empty Then
                         ' In US format the postal code ends the city line; otherwise it goes on a
                         ' line of its own.
                         If IsUSAFormat() Then
-                            sec &= String.Format(" {0}", _postalCode)
+                            cityLine &= String.Format(" {0}", _postalCode)
                         Else
-                            sec &= String.Format("{0}{1}", ControlChars.CrLf, _postalCode)
+                            cityLine &= String.Format("{0}{1}", ControlChars.CrLf, _postalCode)
                         End If
                     Else
-                        sec = _postalCode
+                        cityLine = _postalCode
                     End If
                 End If
-                If sec <> String.Empty Then
+                If cityLine <> String.Empty Then
                     If _address <> String.Empty Then
-                        _address &= String.Format("{0}{1}", ControlChars.CrLf, sec)
+                        _address &= String.Format("{0}{1}", ControlChars.CrLf, cityLine)
                     Else
-                        _address = sec
+                        _address = cityLine
                     End If
                 End If
                 Return _address
