@@ -79,8 +79,8 @@ Namespace Support
             ' The string comparison is culture-sensitive and throws if this item's ItemText is
             ' Nothing.
             If TypeOf obj Is BasicItem Then
-                Dim Compare As BasicItem = DirectCast(obj, BasicItem)
-                Return Me.ItemText.CompareTo(Compare.ItemText)
+                Dim other As BasicItem = DirectCast(obj, BasicItem)
+                Return Me.ItemText.CompareTo(other.ItemText)
             Else
                 Throw New ArgumentException("object is not a BasicItem")
             End If
