@@ -257,12 +257,12 @@ Namespace Support
             ' thousandths. Style 0 puts the deposit notice in the middle panel and style 1 puts it
             ' on top. Any other value leaves all three starts at 0.
             Select Case _CheckPrintDesignerSettings.CheckPrintingStyle
-                Case 0
+                Case CheckPrintingStyle.Stub_CHECK_Stub
                     ' Stub - check - stub
                     ypos4FirstStub = 0
                     yStartFirstCheck = CInt(3.5 * 1000)
                     ypos4SecodStub = CInt(7 * 1000)
-                Case 1
+                Case CheckPrintingStyle.CHECK_Stub_Stub
                     ' Check - stub - stub
                     yStartFirstCheck = 0
                     ypos4FirstStub = CInt(3.5 * 1000)
@@ -543,68 +543,68 @@ Namespace Support
                     format.Alignment = StringAlignment.Near
                     format.LineAlignment = StringAlignment.Center
 
-                    Dim RectF As Rectangle = New Rectangle(_LeftOrigin + 550, ystart + 500, 3025, 250)
+                    Dim cellRect As Rectangle = New Rectangle(_LeftOrigin + 550, ystart + 500, 3025, 250)
                     Dim s As String = _ChkPR.PayTo
                     ' GetFontSize returns a smaller font when the text does not fit the 250 high
                     ' cell.
-                    PrintText(g, s, GetFontSize(g, fnt, s, RectF), blackBrush, RectF, format, True)
+                    PrintText(g, s, GetFontSize(g, fnt, s, cellRect), blackBrush, cellRect, format, True)
 
                     format.Alignment = StringAlignment.Center
                     'employee SSN
                     If ShowSSN() Then
-                        RectF = New Rectangle(_LeftOrigin + 3575, ystart + 500, 1115, 250)
+                        cellRect = New Rectangle(_LeftOrigin + 3575, ystart + 500, 1115, 250)
                         s = _ChkPR.EmployeeSSN
-                        PrintText(g, s, GetFontSize(g, fnt, s, RectF), blackBrush, RectF, format, True)
+                        PrintText(g, s, GetFontSize(g, fnt, s, cellRect), blackBrush, cellRect, format, True)
                     End If
-                    RectF = New Rectangle(_LeftOrigin + 4690, ystart + 500, 1115, 250)
+                    cellRect = New Rectangle(_LeftOrigin + 4690, ystart + 500, 1115, 250)
                     s = _ChkPR.PrintDate.ToShortDateString
-                    PrintText(g, s, GetFontSize(g, fnt, s, RectF), blackBrush, RectF, format, True)
+                    PrintText(g, s, GetFontSize(g, fnt, s, cellRect), blackBrush, cellRect, format, True)
 
-                    RectF = New Rectangle(_LeftOrigin + 5805, ystart + 500, 2187, 250)
+                    cellRect = New Rectangle(_LeftOrigin + 5805, ystart + 500, 2187, 250)
                     s = String.Format("{0} through {1}", _ChkPR.PayPeriodStart.ToShortDateString, _ChkPR.PayPeriodEnd.ToShortDateString)
-                    PrintText(g, s, GetFontSize(g, fnt, s, RectF), blackBrush, RectF, format, True)
+                    PrintText(g, s, GetFontSize(g, fnt, s, cellRect), blackBrush, cellRect, format, True)
 
-                    RectF = New Rectangle(_LeftOrigin + 500, ystart + 2750, 1187, 250)
+                    cellRect = New Rectangle(_LeftOrigin + 500, ystart + 2750, 1187, 250)
                     ' The "n" format adds group separators, so 1234.5 prints as 1,234.50 under
                     ' en-US.
                     s = _ChkPR.PaycheckGross.ToString("n")
-                    PrintText(g, s, GetFontSize(g, fnt, s, RectF), blackBrush, RectF, format, True)
+                    PrintText(g, s, GetFontSize(g, fnt, s, cellRect), blackBrush, cellRect, format, True)
 
-                    RectF = New Rectangle(_LeftOrigin + 500, ystart + 3157, 1187, 250)
+                    cellRect = New Rectangle(_LeftOrigin + 500, ystart + 3157, 1187, 250)
                     s = Decimal.Parse(_ChkPR.YTDGross).ToString("n") ' have to make sure the string is a decimal first
-                    PrintText(g, s, GetFontSize(g, fnt, s, RectF), blackBrush, RectF, format, True)
+                    PrintText(g, s, GetFontSize(g, fnt, s, cellRect), blackBrush, cellRect, format, True)
 
-                    RectF = New Rectangle(_LeftOrigin + 1687, ystart + 2750, 1187, 250)
+                    cellRect = New Rectangle(_LeftOrigin + 1687, ystart + 2750, 1187, 250)
                     s = _ChkPR.Total.ToString("n")
-                    PrintText(g, s, GetFontSize(g, fnt, s, RectF), blackBrush, RectF, format, True)
+                    PrintText(g, s, GetFontSize(g, fnt, s, cellRect), blackBrush, cellRect, format, True)
 
-                    RectF = New Rectangle(_LeftOrigin + 1687, ystart + 3157, 1187, 250)
+                    cellRect = New Rectangle(_LeftOrigin + 1687, ystart + 3157, 1187, 250)
                     s = _ChkPR.CheckNumber
-                    PrintText(g, s, GetFontSize(g, fnt, s, RectF), blackBrush, RectF, format, True)
+                    PrintText(g, s, GetFontSize(g, fnt, s, cellRect), blackBrush, cellRect, format, True)
                     'EIC Payment
-                    RectF = New Rectangle(_LeftOrigin + 2874, ystart + 2750, 1187, 250)
+                    cellRect = New Rectangle(_LeftOrigin + 2874, ystart + 2750, 1187, 250)
                     If _ChkPR.EIC IsNot Nothing Then
                         Dim eicPayment = Decimal.Parse(_ChkPR.EIC)
                         If (eicPayment <> 0) Then
-                            PrintText(g, eicPayment.ToString("n"), GetFontSize(g, fnt, eicPayment.ToString("n"), RectF), blackBrush, RectF, format, True)
+                            PrintText(g, eicPayment.ToString("n"), GetFontSize(g, fnt, eicPayment.ToString("n"), cellRect), blackBrush, cellRect, format, True)
                         End If
                     End If
                     'YTD EIC
-                    RectF = New Rectangle(_LeftOrigin + 2874, ystart + 3157, 1187, 250)
+                    cellRect = New Rectangle(_LeftOrigin + 2874, ystart + 3157, 1187, 250)
                     If _ChkPR.YTDEIC IsNot Nothing Then
-                        Dim eipYTD = Decimal.Parse(_ChkPR.YTDEIC)
-                        If (eipYTD <> 0) Then
-                            PrintText(g, eipYTD.ToString("n"), GetFontSize(g, fnt, eipYTD.ToString("n"), RectF), blackBrush, RectF, format, True)
+                        Dim eicYTD = Decimal.Parse(_ChkPR.YTDEIC)
+                        If (eicYTD <> 0) Then
+                            PrintText(g, eicYTD.ToString("n"), GetFontSize(g, fnt, eicYTD.ToString("n"), cellRect), blackBrush, cellRect, format, True)
                         End If
                     End If
 
-                    RectF = New Rectangle(_LeftOrigin + 4061, ystart + 2750, 1187, 250)
+                    cellRect = New Rectangle(_LeftOrigin + 4061, ystart + 2750, 1187, 250)
                     s = _ChkPR.CurrentAdvance.ToString("n")
-                    PrintText(g, s, GetFontSize(g, fnt, s, RectF), blackBrush, RectF, format, True)
+                    PrintText(g, s, GetFontSize(g, fnt, s, cellRect), blackBrush, cellRect, format, True)
 
-                    RectF = New Rectangle(_LeftOrigin + 4061, ystart + 3157, 1187, 250)
+                    cellRect = New Rectangle(_LeftOrigin + 4061, ystart + 3157, 1187, 250)
                     s = _ChkPR.OutstandingAdvance.ToString("n")
-                    PrintText(g, s, GetFontSize(g, fnt, s, RectF), blackBrush, RectF, format, True)
+                    PrintText(g, s, GetFontSize(g, fnt, s, cellRect), blackBrush, cellRect, format, True)
 
                     '-------------------------------------------------------------
 
@@ -621,7 +621,7 @@ Namespace Support
                     ' separator. Earnings rows need exactly 4 fields; other rows are skipped.
                     For Each j In _ChkPR.PayCheckGrossCollection
 
-                        Dim strArray() As String = Strings.Split(j, Chr(30), -1, CompareMethod.Binary)
+                        Dim strArray() As String = Strings.Split(j, Constants.char30, -1, CompareMethod.Binary)
                         Dim tempFont As Font
                         If strArray.Length = 4 Then
                             blurb1.Add(strArray(0))
@@ -679,7 +679,7 @@ Namespace Support
                             blurb4.Add("-----")
                             If blurb1.Count() <> 30 Then
                                 For Each j In _ChkPR.MiscExpenseCollection
-                                    Dim strArray() As String = Strings.Split(j, Chr(30), -1, CompareMethod.Binary)
+                                    Dim strArray() As String = Strings.Split(j, Constants.char30, -1, CompareMethod.Binary)
                                     Dim tempFont As Font
                                     ' Reimbursement rows need 2 fields; the amount goes in the
                                     ' fourth column and the middle two stay blank.
@@ -714,12 +714,12 @@ Namespace Support
                         End If
                     End If
                     'recheck to see if font changed in 1 to 5 merged cells for all strings
-                    Dim tmpFont1 As Font = GetFontSize(g, fnt, blurb5.Trim, labelrect5)
+                    Dim columnFont As Font = GetFontSize(g, fnt, blurb5.Trim, labelrect5)
 
                     ' All names stacked line by line are measured against the whole 2025 by 1625
                     ' column. A long list therefore also shrinks the font to fit vertically.
-                    If tmpFont1.Size < fnt.Size Then
-                        fnt = New Font(fnt.Name, tmpFont1.Size)
+                    If columnFont.Size < fnt.Size Then
+                        fnt = New Font(fnt.Name, columnFont.Size)
                     End If
                     Dim labelrect6 As Rectangle = New Rectangle(_LeftOrigin + 5313, ystart + 950, 1125, 156)
                     Dim labelrect7 As Rectangle = New Rectangle(_LeftOrigin + 6563, ystart + 950, 625, 156)
@@ -738,7 +738,7 @@ Namespace Support
                     ' need 3 fields, and no row limit applies.
                     If _ChkPR.WithholdingCollection.Count > 0 Then
                         For Each j In _ChkPR.WithholdingCollection
-                            Dim strArray() As String = Strings.Split(j, Chr(30), -1, CompareMethod.Binary)
+                            Dim strArray() As String = Strings.Split(j, Constants.char30, -1, CompareMethod.Binary)
                             Dim tempFont As Font
                             If strArray.Length = 3 Then
                                 withblurb1.Add(strArray(0))
@@ -775,9 +775,9 @@ Namespace Support
                     End If
                     'recheck to see if font changed in 1 to 5 merged cells for all strings
 
-                    tmpFont1 = GetFontSize(g, withFnt, blurb5.Trim, labelrect5)
-                    If tmpFont1.Size < withFnt.Size Then
-                        withFnt = New Font(fnt.Name, tmpFont1.Size)
+                    columnFont = GetFontSize(g, withFnt, blurb5.Trim, labelrect5)
+                    If columnFont.Size < withFnt.Size Then
+                        withFnt = New Font(fnt.Name, columnFont.Size)
                     End If
 
                     ' ------------- Benefits
@@ -797,7 +797,7 @@ Namespace Support
                     ' as stored, without numeric formatting.
                     If _ChkPR.BenefitCollection.Count > 0 Then
                         For Each j In _ChkPR.BenefitCollection
-                            Dim strArray() As String = Strings.Split(j, Chr(30), -1, CompareMethod.Binary)
+                            Dim strArray() As String = Strings.Split(j, Constants.char30, -1, CompareMethod.Binary)
                             Dim tempFont As Font
                             If strArray.Length = 2 Then
                                 benblurb1.Add(strArray(0))
@@ -820,9 +820,9 @@ Namespace Support
                         Next
                     End If
                     'recheck to see if fontsize changed in 1 to 3 cells, and then check again in 4 cells for 4 columns
-                    tmpFont1 = GetFontSize(g, benFnt, blurb5.Trim, labelrect5)
-                    If tmpFont1.Size < benFnt.Size Then
-                        benFnt = New Font(fnt.Name, tmpFont1.Size)
+                    columnFont = GetFontSize(g, benFnt, blurb5.Trim, labelrect5)
+                    If columnFont.Size < benFnt.Size Then
+                        benFnt = New Font(fnt.Name, columnFont.Size)
                     End If
                     '-------------------------------------------------------------
                     'print the values here ONLY if there are values
@@ -922,62 +922,62 @@ Namespace Support
         ''' </summary>
         Public Shared Function NumberToText(inputNumber As Decimal) As String
             'Returns inputNumber as Text in form "*** One Hundred Five and 19/100 Dollars ***"
-            Dim tmpString As String = String.Empty
-            Dim tmpDecString As String = String.Empty
+            Dim words As String = String.Empty
+            Dim amountText As String = String.Empty
             Dim Counter As Integer
             Dim Remainder As Integer
             ' The bound keeps the integer part within the nine digits of the pattern used below.
             If Convert.ToDouble(inputNumber) <= 999999999.99 Then
-                tmpDecString = inputNumber
-                If Not tmpDecString.Contains(".") Then tmpDecString = tmpDecString & ".00"
+                amountText = inputNumber
+                If Not amountText.Contains(".") Then amountText = amountText & ".00"
                 ' Extra decimals are cut, not rounded: 12.349 becomes 12.34.
-                While tmpDecString.Length - tmpDecString.IndexOf(".") > 3
-                    tmpDecString = tmpDecString.Substring(0, tmpDecString.Length - 1)
+                While amountText.Length - amountText.IndexOf(".") > 3
+                    amountText = amountText.Substring(0, amountText.Length - 1)
                 End While
-                inputNumber = CDec(tmpDecString)
+                inputNumber = CDec(amountText)
                 ' Nine integer digits are fixed: 1234567.89 becomes "001234567.89". Characters 0
                 ' to 8 are the three groups, 9 is the point, and 10 to 11 are the cents.
-                tmpDecString = inputNumber.ToString("000000000.00")
+                amountText = inputNumber.ToString("000000000.00")
                 For Counter = 1 To 7 Step 3
                     ' The three-character group converts to an integer, so "234" becomes 234.
-                    Remainder = tmpDecString.Substring(Counter - 1, 3)
+                    Remainder = amountText.Substring(Counter - 1, 3)
                     If Remainder > 0 Then
                         'Find the largest digit in the next set of three
                         If Remainder > 99 Then
-                            tmpString = tmpString & Choose((Remainder \ 100), "One", "Two", "Three", "Four", "Five", "Six", "Seven", "Eight", "Nine") & " Hundred "
+                            words = words & Choose((Remainder \ 100), "One", "Two", "Three", "Four", "Five", "Six", "Seven", "Eight", "Nine") & " Hundred "
                             Remainder = Remainder - (Remainder \ 100 * 100)
                         End If
                         Select Case Remainder
                             Case 1 To 9
                                 'Units
-                                tmpString = tmpString & Choose(Remainder, "One", "Two", "Three", "Four", "Five", "Six", "Seven", "Eight", "Nine")
+                                words = words & Choose(Remainder, "One", "Two", "Three", "Four", "Five", "Six", "Seven", "Eight", "Nine")
                             Case 10 To 19
                                 'Teens
-                                tmpString = tmpString & Choose(Remainder - 9, "Ten", "Eleven", "Twelve", "Thirteen", "Fourteen", "Fifteen", "Sixteen", "Seventeen", "Eighteen", "Nineteen")
+                                words = words & Choose(Remainder - 9, "Ten", "Eleven", "Twelve", "Thirteen", "Fourteen", "Fifteen", "Sixteen", "Seventeen", "Eighteen", "Nineteen")
                             Case 20 To 99
                                 'Tens
-                                tmpString = tmpString & Choose((Remainder \ 10), "", "Twenty", "Thirty", "Forty", "Fifty", "Sixty", "Seventy", "Eighty", "Ninety")
+                                words = words & Choose((Remainder \ 10), "", "Twenty", "Thirty", "Forty", "Fifty", "Sixty", "Seventy", "Eighty", "Ninety")
                                 ' Remainder mod 10 plus 1 picks the unit word. Entry 1 is empty,
                                 ' so 40 gives "Forty" and 45 gives "Forty Five".
-                                tmpString = tmpString & Choose((Remainder - ((Remainder \ 10) * 10)) + 1, "", " One", " Two", " Three", " Four", " Five", " Six", " Seven", " Eight", " Nine")
+                                words = words & Choose((Remainder - ((Remainder \ 10) * 10)) + 1, "", " One", " Two", " Three", " Four", " Five", " Six", " Seven", " Eight", " Nine")
                         End Select
                         Select Case Counter
                             Case 1
-                                tmpString = tmpString & " Million "
+                                words = words & " Million "
                             Case 4
-                                tmpString = tmpString & " Thousand "
+                                words = words & " Thousand "
                         End Select
                     End If
                 Next
                 ' An all-zero integer part produces no group words, so "Zero" stands in.
-                If (tmpDecString.Substring(0, 9) = "000000000") Then
-                    tmpString = "Zero"
+                If (amountText.Substring(0, 9) = "000000000") Then
+                    words = "Zero"
                 End If
-                tmpDecString = String.Format("*** {0} and {1}/100 Dollars ***", tmpString, tmpDecString.Substring(10, 2))
+                amountText = String.Format("*** {0} and {1}/100 Dollars ***", words, amountText.Substring(10, 2))
                 ' Group words leave doubled spaces, such as "One Hundred  Million". This single
                 ' pass collapses them, since no run longer than two arises.
-                tmpDecString = tmpDecString.Replace("  ", " ")
-                Return tmpDecString
+                amountText = amountText.Replace("  ", " ")
+                Return amountText
             Else
                 Return "Error"
             End If
