@@ -621,7 +621,7 @@ Namespace Support
                     ' separator. Earnings rows need exactly 4 fields; other rows are skipped.
                     For Each j In _ChkPR.PayCheckGrossCollection
 
-                        Dim strArray() As String = Strings.Split(j, Constants.char30, -1, CompareMethod.Binary)
+                        Dim strArray() As String = Split(j, Constants.char30)
                         Dim tempFont As Font
                         If strArray.Length = 4 Then
                             blurb1.Add(strArray(0))
@@ -679,7 +679,7 @@ Namespace Support
                             blurb4.Add("-----")
                             If blurb1.Count() <> 30 Then
                                 For Each j In _ChkPR.MiscExpenseCollection
-                                    Dim strArray() As String = Strings.Split(j, Constants.char30, -1, CompareMethod.Binary)
+                                    Dim strArray() As String = Split(j, Constants.char30)
                                     Dim tempFont As Font
                                     ' Reimbursement rows need 2 fields; the amount goes in the
                                     ' fourth column and the middle two stay blank.
@@ -738,7 +738,7 @@ Namespace Support
                     ' need 3 fields, and no row limit applies.
                     If _ChkPR.WithholdingCollection.Count > 0 Then
                         For Each j In _ChkPR.WithholdingCollection
-                            Dim strArray() As String = Strings.Split(j, Constants.char30, -1, CompareMethod.Binary)
+                            Dim strArray() As String = Split(j, Constants.char30)
                             Dim tempFont As Font
                             If strArray.Length = 3 Then
                                 withblurb1.Add(strArray(0))
@@ -797,7 +797,7 @@ Namespace Support
                     ' as stored, without numeric formatting.
                     If _ChkPR.BenefitCollection.Count > 0 Then
                         For Each j In _ChkPR.BenefitCollection
-                            Dim strArray() As String = Strings.Split(j, Constants.char30, -1, CompareMethod.Binary)
+                            Dim strArray() As String = Split(j, Constants.char30)
                             Dim tempFont As Font
                             If strArray.Length = 2 Then
                                 benblurb1.Add(strArray(0))
